@@ -39,7 +39,7 @@ Public Class LogViewerForm
             lst.Items(LogListView.Items.Count - 1).SubItems.Add(PassVal2)
             lst.Items(LogListView.Items.Count - 1).SubItems.Add(PassVal3)
             lst.Items(LogListView.Items.Count - 1).SubItems.Add(PassVal4)
-            If PassVal2 = Global_Value_Form._result_success Then
+            If PassVal2 = UiText.StatusSaved() Then
                 lst.Items(LogListView.Items.Count - 1).ForeColor = Color.MidnightBlue
             Else
                 lst.Items(LogListView.Items.Count - 1).ForeColor = Color.Maroon

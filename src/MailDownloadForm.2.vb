@@ -461,6 +461,8 @@ Partial Public Class MailDownloadForm
         _downloadAllChecked = GetFirstCheckBox().Checked
         _downloadByTypeChecked = GetExtraCheckBox().Checked
         _groupByDateChecked = GetSecondCheckBox().Checked
+        _isDownloading2 = chkEmailWise.Checked
+        _hasErrors = Not chkEmailWise.Checked
 
         If _isDownloading = True Then
 
@@ -507,7 +509,7 @@ Partial Public Class MailDownloadForm
                         filePath = saveDialog.FileName
                         ' The file is opened for append, so exporting to an existing file adds to
                         ' it, header included.
-                        writer = FileSystemHelper.FileSystem.OpenTextFileWriter(filePath, True)
+                        writer = My.Computer.FileSystem.OpenTextFileWriter(filePath, True)
                         ' Full rows take columns 2, 3 and 4. The other mode keeps only distinct
                         ' values of column 2, in first-seen order and compared with case.
                         If ConnectionActive Then
@@ -527,7 +529,7 @@ Partial Public Class MailDownloadForm
                         MsgBox(UiText.ExportCompleted())
                     Else
                         filePath = saveDialog.FileName
-                        writer = FileSystemHelper.FileSystem.OpenTextFileWriter(filePath, True)
+                        writer = My.Computer.FileSystem.OpenTextFileWriter(filePath, True)
                         builder = New StringBuilder()
                         If ConnectionActive Then
                             builder.Append(UiText.CsvHeader())

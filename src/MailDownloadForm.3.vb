@@ -28,4 +28,306 @@ Partial Public Class MailDownloadForm
 
     Public Delegate Sub BoolStateHandler(sender As Object, e As Boolean)
 
+    Public Function GetUserComboBox() As ComboBox
+        Return txtLogin
+    End Function
+
+    Public Function GetPasswordTextBox() As TextBox
+        Return txtPassword
+    End Function
+
+    Public Function GetKeywordsTextBox() As TextBox
+        Return txtFilter
+    End Function
+
+    Public Function GetFolderTreeView() As TreeView
+        Return TreeView1
+    End Function
+
+    Public Function GetFolderTree() As TreeView
+        Return TreeView1
+    End Function
+
+    Public Function GetMessagesListView() As ListView
+        Return lstMails
+    End Function
+
+    Public Function GetMessagesList() As ListView
+        Return lstMails
+    End Function
+
+    Public Function GetStartDatePicker() As DateTimePicker
+        Return DateTimeFrom
+    End Function
+
+    Public Function GetEndDatePicker() As DateTimePicker
+        Return DateTimeTo
+    End Function
+
+    Public Function GetSecondOptionCheckBox() As CheckBox
+        Return checkFrom
+    End Function
+
+    Public Function GetOptionCheckBox() As CheckBox
+        Return checkTo
+    End Function
+
+    Public Function GetFirstCheckBox() As CheckBox
+        Return chkAttach
+    End Function
+
+    Public Function GetMainCheckBox() As CheckBox
+        Return chkAttach
+    End Function
+
+    Public Function GetExtraCheckBox() As CheckBox
+        Return chkApplyFilter
+    End Function
+
+    Public Function GetSecondCheckBox() As CheckBox
+        Return chkEmail
+    End Function
+
+    Public Function GetNameTextBox() As TextBox
+        Return txtPath
+    End Function
+
+    Public Function GetThirdListView() As ListView
+        Return lstQuery
+    End Function
+
+    Public Function GetSecondListView() As ListView
+        Return MainWindow.GetOptionsForm().DownloadExtensionList
+    End Function
+
+    Public Function GetTreePanel() As Panel
+        Return pnlSaveOption
+    End Function
+
+    Public Function GetMessageCountLabel() As ToolStripStatusLabel
+        Return lblAttachEmail
+    End Function
+
+    Public Function GetFolderCountLabel() As ToolStripStatusLabel
+        Return lblAttachEmail
+    End Function
+
+    Public Function GetStatusLabel() As ToolStripStatusLabel
+        Return lblAttachment
+    End Function
+
+    Public Function GetAttachmentCountLabel() As ToolStripStatusLabel
+        Return lblAttachment
+    End Function
+
+    Public Function GetSavedCountLabel() As Label
+        Return lblProcess
+    End Function
+
+    Public Function GetConnectionStatusLabel() As ToolStripStatusLabel
+        Return ToolStripStatusLabel1
+    End Function
+    Private _columnSorter As New ListViewItemComparer()
+
+    Private Sub InitializeView()
+        _searchQuery = UiText.DefaultSearchQuery()
+        _defaultFolder = UiText.Comma()
+        _folderNames = New List(Of String)
+        _messageRows = New List(Of String())
+        _messageCache = New Dictionary(Of String, ImapX.Message)
+        _checkedFolderNames = New List(Of String)
+        _excludedFilters = New List(Of String)
+        _folderBrowser = New FolderBrowserDialog()
+        _folderBrowser.SelectedPath = GetNameTextBox().Text
+        SelectedFolders = New List(Of String)
+        SharedMessageRows = New List(Of String())
+
+        AddHandler btnStart.Click, AddressOf OnScanClick
+        AddHandler btnGetFolders.Click, AddressOf OnRefreshClick
+        AddHandler btnRefreshFolder.Click, AddressOf OnRefreshClick
+        AddHandler btnSelAllFolder.Click, AddressOf OnDownloadInBackgroundClick
+        AddHandler btnUnSelAllFolder.Click, AddressOf OnClearCheckedClick
+        AddHandler blnClose.Click, AddressOf OnDisconnectClick
+        AddHandler btnSaveOption.Click, AddressOf OnSaveOptionClick
+        AddHandler SavBtn.Click, AddressOf OnStartButtonClick
+        AddHandler btnOptionCancel.Click, AddressOf OnOptionCancelClick
+        AddHandler btnBrowse.Click, AddressOf OnBrowseClick
+        AddHandler txtPath.TextChanged, AddressOf OnPathChanged
+        AddHandler btnClearEmails.Click, AddressOf OnClearListClick
+        AddHandler Button1.Click, AddressOf OnOptionsClick
+        AddHandler ToolStripMenuFilter.Click, AddressOf OnFilterClick
+        AddHandler btnLog.Click, AddressOf OnLogClick
+        AddHandler ToolStripMenuItem1.Click, AddressOf OnHomepageClick
+        AddHandler AboutToolStripMenuItem.Click, AddressOf OpenSupportLink
+        AddHandler txtLogin.SelectedIndexChanged, AddressOf LoadSelectedAccount
+        AddHandler lstMails.ColumnClick, AddressOf OnColumnClick
+    End Sub
+
+    ''' <summary>
+    ''' The scan starts once the progress dialog is up, so the worker always has a dialog to update
+    ''' and to close.
+    ''' </summary>
+    Private Sub OnScanClick(sender As Object, e As EventArgs)
+        _cancelRequested = False
+        _loadThread = New System.Threading.Thread(AddressOf ExportMessages)
+        BeginInvoke(New MethodInvoker(AddressOf _loadThread.Start))
+        OpenConnectionDialog()
+    End Sub
+
+    Private Sub OnSaveOptionClick(sender As Object, e As EventArgs)
+        GetTreePanel().Visible = True
+        GetTreePanel().BringToFront()
+    End Sub
+
+    Private Sub OnOptionCancelClick(sender As Object, e As EventArgs)
+        GetTreePanel().Visible = False
+    End Sub
+
+    Private Sub OnBrowseClick(sender As Object, e As EventArgs)
+        If _folderBrowser.ShowDialog() = DialogResult.OK Then GetNameTextBox().Text = _folderBrowser.SelectedPath
+    End Sub
+
+    Private Sub OnPathChanged(sender As Object, e As EventArgs)
+        _folderBrowser.SelectedPath = GetNameTextBox().Text
+    End Sub
+
+    Private Sub OnFilterClick(sender As Object, e As EventArgs)
+        MainWindow.GetFilterForm().ShowDialog()
+    End Sub
+
+    Private Sub OnLogClick(sender As Object, e As EventArgs)
+        Using log As New LogViewerForm()
+            log.ShowDialog()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A second click on the same column reverses the order. The sorter is taken off after sorting,
+    ''' so rows added later are appended and keep their sub-items in their own row.
+    ''' </summary>
+    Private Sub OnColumnClick(sender As Object, e As ColumnClickEventArgs)
+        If _columnSorter.SortColumn = e.Column AndAlso _columnSorter.SortDirection = SortOrder.Ascending Then
+            _columnSorter.SortDirection = SortOrder.Descending
+        Else
+            _columnSorter.SetSortColumn(e.Column)
+            _columnSorter.SortDirection = SortOrder.Ascending
+        End If
+        GetMessagesList().ListViewItemSorter = _columnSorter
+        GetMessagesList().Sort()
+        GetMessagesList().ListViewItemSorter = Nothing
+    End Sub
+
+    Public Sub AddMessageRow(obj_listview As ListView, result As String, result2 As String, result3 As String, result4 As String, result5 As String, result6 As String, result7 As String)
+        If obj_listview.InvokeRequired Then
+            obj_listview.Invoke(New AddMessageRowHandler(AddressOf AddMessageRow), New Object() {obj_listview, result, result2, result3, result4, result5, result6, result7})
+        Else
+            ' The row is keyed by the UId, which BuildDownloadPath looks the row up by.
+            Dim row As ListViewItem = obj_listview.Items.Add(result6, (obj_listview.Items.Count + 1).ToString, 0)
+            row.SubItems.AddRange(New String() {result, result2, result3, result4, result5, result6, result7})
+            row.Checked = True
+            GetStatusLabel().Text = (Convert.ToInt32(GetStatusLabel().Text) + Convert.ToInt32(result)).ToString
+        End If
+    End Sub
+
+    Public Sub UpdateProgressText()
+        _progressForm.TitleLabel.Text = _serverHost
+    End Sub
+
+    Public Sub CloseProgressDialog()
+        _progressForm.Close()
+    End Sub
+
+    Public Sub ShowProgressDialog()
+        _progressForm.ShowDialog()
+    End Sub
+
+    Public Sub SetStatusItemText(stbar As StatusStrip, i As Integer, msg As String)
+        If stbar.InvokeRequired Then
+            stbar.Invoke(New SetStatusItemTextHandler(AddressOf SetStatusItemText), New Object() {stbar, i, msg})
+        Else
+            stbar.Items(i).Text = msg
+        End If
+    End Sub
+
+    Public Sub AddTreeNode(temp_treeview As TreeView, result As String)
+        If temp_treeview.InvokeRequired Then
+            temp_treeview.Invoke(New AddTreeNodeHandler(AddressOf AddTreeNode), New Object() {temp_treeview, result})
+        Else
+            temp_treeview.Nodes.Add(result, result)
+        End If
+    End Sub
+
+    Public Sub AddChildTreeNode(temp_treeview As TreeView, result As String, result2 As String)
+        If temp_treeview.InvokeRequired Then
+            temp_treeview.Invoke(New AddChildTreeNodeHandler(AddressOf AddChildTreeNode), New Object() {temp_treeview, result, result2})
+        Else
+            temp_treeview.Nodes(result).Nodes.Add(result2, result2)
+        End If
+    End Sub
+
+    Public Sub AddGrandchildTreeNode(temp_treeview As TreeView, result As String, result2 As String, result3 As String)
+        If temp_treeview.InvokeRequired Then
+            temp_treeview.Invoke(New AddGrandchildTreeNodeHandler(AddressOf AddGrandchildTreeNode), New Object() {temp_treeview, result, result2, result3})
+        Else
+            temp_treeview.Nodes(result).Nodes(result2).Nodes.Add(result3, result3)
+        End If
+    End Sub
+
+    Private Sub ReloadMessages()
+        Dim loader As New System.Threading.Thread(AddressOf LoadFolders)
+        loader.Start()
+    End Sub
+
+    ''' <summary>
+    ''' Connects and logs in with the same client that ExportMessages uses, saves the account when
+    ''' asked, and lists the server's folders three levels deep. Each node's Name is the folder's own
+    ''' name, which ExportMessages looks the folder up by.
+    ''' </summary>
+    Private Sub LoadFolders()
+        Try
+            If _imapClient Is Nothing Then _imapClient = New ImapX.ImapClient(UiText.ImapHost(), 993, True, True)
+            If Not _imapClient.IsConnected Then _imapClient.Connect()
+            If Not _imapClient.IsAuthenticated AndAlso Not _imapClient.Login(GetUserComboBox().Text, GetPasswordTextBox().Text) Then
+                MsgBox(UiText.UnableToConnect())
+                Return
+            End If
+            SetStatusItemText(StatusStrip1, 0, UiText.LoginSucceeded())
+            If chkSaveLogin.Checked Then
+                System.IO.Directory.CreateDirectory(AppDataDirectory)
+                System.IO.File.AppendAllText(AppDataDirectory & UiText.AccountsFile(), GetUserComboBox().Text & UiText.CredentialSeparatorText() & GetPasswordTextBox().Text & UiText.AccountSeparator())
+            End If
+            GetFolderTreeView().Invoke(New MethodInvoker(AddressOf GetFolderTreeView().Nodes.Clear))
+            For Each folder As ImapX.Folder In _imapClient.Folders
+                AddTreeNode(GetFolderTreeView(), folder.Name)
+                For Each child As ImapX.Folder In folder.SubFolders
+                    AddChildTreeNode(GetFolderTreeView(), folder.Name, child.Name)
+                    For Each grandchild As ImapX.Folder In child.SubFolders
+                        AddGrandchildTreeNode(GetFolderTreeView(), folder.Name, child.Name, grandchild.Name)
+                    Next
+                Next
+            Next
+        Catch ex As Exception
+            MsgBox(UiText.UnableToConnect())
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Brings the window back to the disconnected state: the closed session's folders go.
+    ''' </summary>
+    Private Sub BeginSync()
+        GetFolderTreeView().Nodes.Clear()
+    End Sub
+
+    Private Sub ResetState()
+        _isDownloading = False
+    End Sub
+
+    ''' <summary>
+    ''' True when the address contains one of the include entries (or there is none) and none of the
+    ''' exclude entries, ignoring case.
+    ''' </summary>
+    Public Function ImapValidator(address As String, includeEntries() As String, excludeEntries() As String) As Boolean
+        Dim included As Boolean = includeEntries.Length = 0 OrElse includeEntries.Any(Function(entry) address.IndexOf(entry, StringComparison.OrdinalIgnoreCase) >= 0)
+        Return included AndAlso Not excludeEntries.Any(Function(entry) address.IndexOf(entry, StringComparison.OrdinalIgnoreCase) >= 0)
+    End Function
 End Class

@@ -191,7 +191,7 @@ Partial Public Class MailDownloadForm
     End Sub
 
     Public Sub UpdateProgressLabel()
-        _progressForm.lblUpdate.Text = UiText.WorkingPrefix() & _maxMessages.ToString & UiText.AttachmentsFound()
+        _progressForm.MessagesLabel.Text = UiText.WorkingPrefix() & _maxMessages.ToString & UiText.AttachmentsFound()
         ' This must run on the UI thread, which is why callers use Invoke. A folder with 0
         ' messages gives the bar a Maximum of 0.
         _progressForm.ProgressBar2.Maximum = _maxMessages
@@ -204,7 +204,7 @@ Partial Public Class MailDownloadForm
             ' DownloadMessages, _maxMessages is at least _attachmentCounter, so the divisor is
             ' never 0.
             Dim value As Integer = CInt(((CDbl(_attachmentCounter) / CDbl(_maxMessages)) * 100))
-            _progressForm.lblUpdate.Text = UiText.DonePrefix() & value.ToString & UiText.PercentComplete() & _currentFolderLabel & UiText.ProcessingText() & _attachmentCounter.ToString & UiText.OfText() & _maxMessages.ToString & UiText.AttachmentsFound()
+            _progressForm.MessagesLabel.Text = UiText.DonePrefix() & value.ToString & UiText.PercentComplete() & _currentFolderLabel & UiText.ProcessingText() & _attachmentCounter.ToString & UiText.OfText() & _maxMessages.ToString & UiText.AttachmentsFound()
             ' ProgressBar throws if Value exceeds Maximum. Both numbers come from the same
             ' folder's message list.
             _progressForm.ProgressBar2.Value = _attachmentCounter
@@ -212,7 +212,7 @@ Partial Public Class MailDownloadForm
         Else
             ' This branch is used while RunFilteredExport sets SuppressPrompts. The bar and the
             ' saved-count label are left untouched.
-            _progressForm.lblUpdate.Text = UiText.ScanningMessages() & _attachmentCounter.ToString & UiText.OfText() & _maxMessages.ToString & UiText.AttachmentsFound()
+            _progressForm.MessagesLabel.Text = UiText.ScanningMessages() & _attachmentCounter.ToString & UiText.OfText() & _maxMessages.ToString & UiText.AttachmentsFound()
         End If
 
     End Sub
@@ -592,7 +592,7 @@ Partial Public Class MailDownloadForm
             End If
 
             ' Without activation, the pass stops once _currentTotal equals 20.
-            If AppSettings.IsActivated = False Then
+            If AppSettings.IsRegistered = False Then
                 If _currentTotal = 20 Then
                     Exit For
 
