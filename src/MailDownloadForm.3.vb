@@ -233,8 +233,15 @@ Partial Public Class MailDownloadForm
         _progressForm.TitleLabel.Text = _serverHost
     End Sub
 
+    ''' <summary>
+    ''' Under Mono a closed dialog loses its window handle, and the next run's worker reaches its
+    ''' dialog through Invoke before ShowProgressDialog shows it, so the next dialog is made ready
+    ''' here.
+    ''' </summary>
     Public Sub CloseProgressDialog()
         _progressForm.Close()
+        _progressForm = New ProgressForm()
+        Dim handle As IntPtr = _progressForm.Handle
     End Sub
 
     Public Sub ShowProgressDialog()

@@ -1,0 +1,8 @@
+#!/bin/bash
+# Builds the program and runs its tests under Xvfb against the local Dovecot (started here, stopped at
+# the end). Run as root from anywhere.
+set -euo pipefail
+cd "$(dirname "$0")/.."
+bash tests/mailserver/start.sh
+trap 'bash tests/mailserver/stop.sh' EXIT
+xvfb-run -a -s "-screen 0 1280x800x24" dotnet test tests/AppDesignerForms.Tests
