@@ -604,6 +604,7 @@ Partial Public Class MailDownloadForm
                 ' number.
                 _folderNames.Clear()
                 _messageRows.Clear()
+                _messageCache.Clear()
                 GetMessageCountLabel().Text = CStr(0)
                 GetFolderCountLabel().Text = CStr(0)
                 GetStatusLabel().Text = CStr(0)

@@ -29,7 +29,7 @@ Partial Public Class MailDownloadForm
         Dim FoundFolder As Boolean
         Try            'Try To open IMAP an ACCESS IT.
             ' Per-run state is reset here. _downloadAttempts and _messageCache are not reset, so
-            ' they build up across runs.
+            ' they build up across runs; clearing the list empties _messageCache.
             _folderNames.Clear()
             _failedCount = 0
             _lastSelectedItem = 0
