@@ -566,9 +566,9 @@ Partial Public Class MailDownloadForm
                 ElseIf DateTime.Compare(msgTime, Convert.ToDateTime(GetStartDatePicker().Value)) >= 0 And DateTime.Compare(msgTime, Convert.ToDateTime(GetEndDatePicker().Value)) <= 0 Then
                     DownloadMessageAttachments(i, _messageCache.Values(i).From.Address.ToString)
                 ElseIf DateTime.Compare(msgTime, Convert.ToDateTime(GetStartDatePicker().Value)) < 0 Then
-                    ' Leaving the loop at the first message before the start date means later
-                    ' cache entries are never checked, even if they fall inside the range.
-                    Exit For
+                    ' A message before the start date is skipped; later cache entries are still
+                    ' checked, as they may fall inside the range.
+                    Continue For
                 End If
 
                 'SHARE BEFORE DATE
@@ -584,7 +584,7 @@ Partial Public Class MailDownloadForm
                 If DateTime.Compare(msgTime, Convert.ToDateTime(GetEndDatePicker().Value)) >= 0 Then
                     DownloadMessageAttachments(i, _messageCache.Values(i).From.Address.ToString)
                 ElseIf DateTime.Compare(msgTime, Convert.ToDateTime(GetEndDatePicker().Value)) < 0 Then
-                    Exit For
+                    Continue For
                 End If
 
             ElseIf GetSecondOptionCheckBox().Checked = False And GetOptionCheckBox().Checked = False Then

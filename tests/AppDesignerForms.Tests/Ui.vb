@@ -11,7 +11,18 @@ Imports System.Threading
 Public Module Ui
     Public ReadOnly Boxes As New List(Of String)
     Public Answer As DialogResult
-    Public DialogHandler As Func(Of Form, Boolean)
+    Private _dialogHandler As Func(Of Form, Boolean)
+    ''' <summary>Handles the program's other modal dialogs; True once a dialog is dealt with.</summary>
+    Public Property DialogHandler As Func(Of Form, Boolean)
+        Get
+            Return _dialogHandler
+        End Get
+        Set(value As Func(Of Form, Boolean))
+            _dialogHandler = value
+            _handled.Clear()
+        End Set
+    End Property
+    Private DialogFailure As Exception
     Public ReadOnly DataFolder As String = Path.Combine(Path.GetTempPath(), "AppDesignerForms.Tests")
     Private _host As Form
     Private ReadOnly _handled As New HashSet(Of Form)
@@ -26,11 +37,13 @@ Public Module Ui
                 Boxes.Clear()
                 Answer = DialogResult.Yes
                 DialogHandler = Nothing
+                DialogFailure = Nothing
                 If Directory.Exists(DataFolder) Then Directory.Delete(DataFolder, True)
                 Directory.CreateDirectory(DataFolder)
                 MailDownloadForm.AppDataDirectory = Path.Combine(DataFolder, "settings")
                 Try
                     body()
+                    If DialogFailure IsNot Nothing Then ExceptionDispatchInfo.Capture(DialogFailure).Throw()
                 Catch ex As Exception
                     failure = ex
                 Finally
@@ -65,6 +78,7 @@ Public Module Ui
     End Sub
 
     Private Sub AnswerDialogs(sender As Object, e As EventArgs)
+        _handled.RemoveWhere(Function(f) f.IsDisposed OrElse Not f.Visible)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If _handled.Contains(f) OrElse Not f.Visible Then Continue For
             If f.GetType().Name = "MessageBoxForm" Then
@@ -72,8 +86,14 @@ Public Module Ui
                 Boxes.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
                 Dim result As DialogResult = Answer
                 f.BeginInvoke(New MethodInvoker(Sub() f.DialogResult = result))
-            ElseIf f.Modal AndAlso DialogHandler IsNot Nothing AndAlso DialogHandler(f) Then
-                _handled.Add(f)
+            ElseIf f.Modal AndAlso DialogHandler IsNot Nothing Then
+                Try
+                    If DialogHandler(f) Then _handled.Add(f)
+                Catch ex As Exception
+                    _handled.Add(f)
+                    DialogFailure = ex
+                    f.Close()
+                End Try
             End If
         Next
     End Sub
@@ -117,6 +137,19 @@ Public Module Ui
         form.btnStart.PerformClick()
         WaitUntil(Function() Boxes.Skip(boxesBefore).Contains(UiText.DoneMessage()))
     End Sub
+
+    ''' <summary>Opens the download options, sets the target folder and presses Start.</summary>
+    Public Sub Download(form As MailDownloadForm, target As String)
+        form.btnSaveOption.PerformClick()
+        form.txtPath.Text = target
+        form.SavBtn.PerformClick()
+    End Sub
+
+    ''' <summary>The files under a folder, relative to it, sorted, with "/" between parts.</summary>
+    Public Function FilesUnder(folder As String) As String()
+        If Not Directory.Exists(folder) Then Return {}
+        Return Directory.GetFiles(folder, "*", SearchOption.AllDirectories).Select(Function(f) f.Substring(folder.Length + 1).Replace("\", "/")).OrderBy(Function(f) f, StringComparer.Ordinal).ToArray()
+    End Function
 
     Public Function Column(form As MailDownloadForm, index As Integer) As String()
         Return form.lstMails.Items.Cast(Of ListViewItem).Select(Function(row) row.SubItems(index).Text).ToArray()

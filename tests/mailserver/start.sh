@@ -96,6 +96,10 @@ namespace inbox {
   inbox = yes
   separator = /
 }
+# Every test window opens its own session.
+protocol imap {
+  mail_max_userip_connections = 100
+}
 service imap-login {
   inet_listener imap {
     port = 0
