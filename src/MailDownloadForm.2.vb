@@ -718,9 +718,9 @@ Partial Public Class MailDownloadForm
         If MainWindow.GetFilterForm().GetIncludeModeCheckBox().Checked = False Then
             For x = 0 To z.Length - 1 Step 1
                 For s = 0 To invertSepArr.Length - 1
-                    ' A row is added when it fails to end with at least one entry. Exit For keeps
-                    ' it from being added more than once.
-                    If y(x)(2).EndsWith(invertSepArr(s)) = False Then
+                    ' A row is added when it ends with none of the entries. Exit For keeps it from
+                    ' being added more than once.
+                    If Not invertSepArr.Any(Function(entry) y(x)(2).EndsWith(entry)) Then
                         GetMessagesList().Items.Add(y(x)(0))
                         GetMessagesList().Items.Item(invert).SubItems.Add(y(x)(1))
                         GetMessagesList().Items.Item(invert).SubItems.Add(y(x)(2))

@@ -51,6 +51,9 @@ Public Module Ui
                         If f IsNot _host Then f.Dispose()
                     Next
                     MainWindow.ui().Dispose()
+                    MainWindow.GetOptionsForm().Dispose()
+                    MainWindow.GetFilterForm().Dispose()
+                    MainWindow.GetExportOptionsForm().Dispose()
                     AppSettings.IsRegistered = False
                     MailDownloadForm.ReloadRequested = False
                 End Try
