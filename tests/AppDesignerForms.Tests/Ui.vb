@@ -129,6 +129,8 @@ Public Module Ui
         Dim boxesBefore As Integer = Boxes.Count
         form.btnGetFolders.PerformClick()
         WaitUntil(Function() Boxes.Count > boxesBefore OrElse {"INBOX", "2024", "Sent Mail"}.All(Function(name) form.TreeView1.Nodes.Find(name, True).Length > 0))
+        ' The loader may still be asking for the last folder's subfolders.
+        Pump(300)
     End Sub
 
     ''' <summary>Checks the named folders and presses Scan; waits for the done message.</summary>
