@@ -127,6 +127,7 @@ Partial Public Class MailDownloadForm
     Public Function GetConnectionStatusLabel() As ToolStripStatusLabel
         Return ToolStripStatusLabel1
     End Function
+
     Private _columnSorter As New ListViewItemComparer()
 
     Private Sub InitializeView()
@@ -334,7 +335,7 @@ Partial Public Class MailDownloadForm
     ''' exclude entries, ignoring case.
     ''' </summary>
     Public Function ImapValidator(address As String, includeEntries() As String, excludeEntries() As String) As Boolean
-        Dim included As Boolean = includeEntries.Length = 0 OrElse includeEntries.Any(Function(entry) address.IndexOf(entry, StringComparison.OrdinalIgnoreCase) >= 0)
-        Return included AndAlso Not excludeEntries.Any(Function(entry) address.IndexOf(entry, StringComparison.OrdinalIgnoreCase) >= 0)
+        Dim matches As Func(Of String, Boolean) = Function(entry) address.IndexOf(entry, StringComparison.OrdinalIgnoreCase) >= 0
+        Return (includeEntries.Length = 0 OrElse includeEntries.Any(matches)) AndAlso Not excludeEntries.Any(matches)
     End Function
 End Class

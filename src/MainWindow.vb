@@ -14,22 +14,24 @@ Public Module MainWindow
     End Sub
 
     Public Function ui() As MailDownloadForm
-        If _mainForm Is Nothing OrElse _mainForm.IsDisposed Then _mainForm = New MailDownloadForm()
-        Return _mainForm
+        Return Instance(_mainForm)
     End Function
 
     Public Function GetOptionsForm() As ExtensionFilterForm
-        If _optionsForm Is Nothing OrElse _optionsForm.IsDisposed Then _optionsForm = New ExtensionFilterForm()
-        Return _optionsForm
+        Return Instance(_optionsForm)
     End Function
 
     Public Function GetFilterForm() As ListFilterForm
-        If _filterForm Is Nothing OrElse _filterForm.IsDisposed Then _filterForm = New ListFilterForm()
-        Return _filterForm
+        Return Instance(_filterForm)
     End Function
 
     Public Function GetExportOptionsForm() As ExportOptionsForm
-        If _exportOptionsForm Is Nothing OrElse _exportOptionsForm.IsDisposed Then _exportOptionsForm = New ExportOptionsForm()
-        Return _exportOptionsForm
+        Return Instance(_exportOptionsForm)
+    End Function
+
+    ''' <summary>The form kept in the field, made anew when there is none or it was closed for good.</summary>
+    Private Function Instance(Of T As {Form, New})(ByRef form As T) As T
+        If form Is Nothing OrElse form.IsDisposed Then form = New T()
+        Return form
     End Function
 End Module

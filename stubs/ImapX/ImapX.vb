@@ -144,12 +144,6 @@ Namespace ImapX
             Next
         End Sub
 
-        Public ReadOnly Property Count As Integer
-            Get
-                Return _items.Count
-            End Get
-        End Property
-
         ''' <summary>The folder with this name. Throws KeyNotFoundException for an unknown name.</summary>
         Default Public ReadOnly Property Item(name As String) As Folder
             Get
