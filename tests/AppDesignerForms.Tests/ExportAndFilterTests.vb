@@ -58,6 +58,7 @@ Public Class ExportAndFilterTests
 
                 ' Cancel in the export options writes nothing.
                 Ui.DialogHandler = Function(dialog)
+                                       If TypeOf dialog IsNot ExportOptionsForm Then Return False
                                        DirectCast(dialog, ExportOptionsForm).CancelExportButton.PerformClick()
                                        Return True
                                    End Function
@@ -70,7 +71,8 @@ Public Class ExportAndFilterTests
     ''' <summary>Opens the filter form from its menu item and lets the step fill it and press a button.</summary>
     Private Shared Sub Filter(form As MailDownloadForm, steps As Action(Of ListFilterForm))
         Ui.DialogHandler = Function(dialog)
-                               Dim filterForm As ListFilterForm = DirectCast(dialog, ListFilterForm)
+                               Dim filterForm As ListFilterForm = TryCast(dialog, ListFilterForm)
+                               If filterForm Is Nothing Then Return False
                                steps(filterForm)
                                filterForm.Close()
                                Return True
