@@ -1,14 +1,6 @@
 Imports System.Reflection
 
 Public Class DownloadTests
-    Private Shared Function ScannedWindow(folder As String) As MailDownloadForm
-        Dim form As MailDownloadForm = Ui.OpenMainWindow()
-        Ui.Connect(form)
-        Ui.Scan(form, folder)
-        Ui.Boxes.Clear()
-        Return form
-    End Function
-
     Private Shared Function Target(name As String) As String
         Return Path.Combine(Ui.DataFolder, name)
     End Function
@@ -62,7 +54,7 @@ Public Class DownloadTests
     Public Sub DownloadSavesTheAttachmentsOfTheCheckedMailsInAFolderPerSender()
         Ui.Run(
             Sub()
-                Dim form As MailDownloadForm = ScannedWindow("INBOX")
+                Dim form As MailDownloadForm = Ui.ScannedWindow("INBOX")
                 form.chkEmailWise.Checked = True
                 Ui.Download(form, Target("out"))
                 Assert.Equal({UiText.TrialLimitNotice()}, Ui.Boxes)
@@ -86,7 +78,7 @@ Public Class DownloadTests
     Public Sub TheLogListsEachSavedAttachmentWithItsSenderAndFolder()
         Ui.Run(
             Sub()
-                Dim form As MailDownloadForm = ScannedWindow("Sent Mail")
+                Dim form As MailDownloadForm = Ui.ScannedWindow("Sent Mail")
                 form.lstMails.Items(1).Checked = False
                 form.chkEmailWise.Checked = True
                 Ui.Download(form, Target("out"))
@@ -114,7 +106,7 @@ Public Class DownloadTests
     Public Sub DownloadMakesAFolderPerSenderAndDateUnlessPerSenderIsChecked()
         Ui.Run(
             Sub()
-                Dim form As MailDownloadForm = ScannedWindow("2024")
+                Dim form As MailDownloadForm = Ui.ScannedWindow("2024")
                 Ui.Download(form, Target("out"))
                 Dim q1 As String = SenderDateFolder("carol@example.net", New DateTime(2024, 3, 1))
                 Dim q2 As String = SenderDateFolder("carol@example.net", New DateTime(2024, 7, 15))
@@ -126,7 +118,7 @@ Public Class DownloadTests
     Public Sub AppliedTypesLimitTheDownloadToThoseTypes()
         Ui.Run(
             Sub()
-                Dim form As MailDownloadForm = ScannedWindow("Projects")
+                Dim form As MailDownloadForm = Ui.ScannedWindow("Projects")
                 ChooseTypes(form, Sub(dialog)
                                       dialog.ExtensionTextBox.Text = ".jpg"
                                       dialog.AddExtensionButton.PerformClick()
@@ -145,7 +137,7 @@ Public Class DownloadTests
         Ui.Run(
             Sub()
                 ' Work/Projects holds, in this order: 3 Feb 2025 (alice), 24 Dec 2024 (bob), 12 May 2025 (carol).
-                Dim form As MailDownloadForm = ScannedWindow("Projects")
+                Dim form As MailDownloadForm = Ui.ScannedWindow("Projects")
                 form.chkEmailWise.Checked = True
                 Dim senders = Function(name As String) Ui.FilesUnder(Target(name)).Select(Function(f) f.Split("/"c)(1)).Distinct().ToArray()
 
@@ -181,7 +173,7 @@ Public Class DownloadTests
         Ui.Run(
             Sub()
                 ' INBOX holds 6 attachments; the count goes on across downloads in one window.
-                Dim form As MailDownloadForm = ScannedWindow("INBOX")
+                Dim form As MailDownloadForm = Ui.ScannedWindow("INBOX")
                 Dim saved As Integer = 0
                 For run As Integer = 1 To 5
                     Ui.Download(form, Target("run" & run))
@@ -197,7 +189,7 @@ Public Class DownloadTests
     Public Sub DownloadNeedsAnOptionAndACheckedMail()
         Ui.Run(
             Sub()
-                Dim form As MailDownloadForm = ScannedWindow("INBOX")
+                Dim form As MailDownloadForm = Ui.ScannedWindow("INBOX")
                 form.chkAttach.Checked = False
                 Ui.Download(form, Target("none"))
                 form.chkAttach.Checked = True

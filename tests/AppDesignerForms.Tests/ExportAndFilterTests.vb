@@ -1,12 +1,4 @@
 Public Class ExportAndFilterTests
-    Private Shared Function ScannedInbox() As MailDownloadForm
-        Dim form As MailDownloadForm = Ui.OpenMainWindow()
-        Ui.Connect(form)
-        Ui.Scan(form, "INBOX")
-        Ui.Boxes.Clear()
-        Return form
-    End Function
-
     ''' <summary>Starts an export of the senders; the export options and Save As dialogs are answered.</summary>
     Private Shared Sub Export(form As MailDownloadForm, fullRows As Boolean, fileType As Integer, fileName As String)
         Ui.DialogHandler = Function(dialog)
@@ -31,7 +23,7 @@ Public Class ExportAndFilterTests
     Public Sub TheUnregisteredCopyShowsTheNoticeAndWritesNoFile()
         Ui.Run(
             Sub()
-                Dim form As MailDownloadForm = ScannedInbox()
+                Dim form As MailDownloadForm = Ui.ScannedWindow("INBOX")
                 Export(form, True, 0, Path.Combine(Ui.DataFolder, "senders.txt"))
                 Assert.Equal({UiText.TrialNotice()}, Ui.Boxes)
                 Assert.Empty(Directory.GetFiles(Ui.DataFolder, "senders*", SearchOption.AllDirectories))
@@ -42,7 +34,7 @@ Public Class ExportAndFilterTests
     Public Sub ARegisteredCopyWritesTheSendersAsTextOrCsv()
         Ui.Run(
             Sub()
-                Dim form As MailDownloadForm = ScannedInbox()
+                Dim form As MailDownloadForm = Ui.ScannedWindow("INBOX")
                 AppSettings.IsRegistered = True
                 Dim text As String = Path.Combine(Ui.DataFolder, "senders.txt")
                 Export(form, True, 0, text)
@@ -84,7 +76,7 @@ Public Class ExportAndFilterTests
     Public Sub TheAddressEndingFilterKeepsOrDropsTheMatchingRows()
         Ui.Run(
             Sub()
-                Dim form As MailDownloadForm = ScannedInbox()
+                Dim form As MailDownloadForm = Ui.ScannedWindow("INBOX")
                 Filter(form, Sub(f)
                                  f.IncludeModeCheckBox.Checked = True
                                  f.EndingTextBox.Text = ".org; .net"
@@ -113,7 +105,7 @@ Public Class ExportAndFilterTests
     Public Sub TheSenderFilterKeepsIncludedAndDropsExcludedSenders()
         Ui.Run(
             Sub()
-                Dim form As MailDownloadForm = ScannedInbox()
+                Dim form As MailDownloadForm = Ui.ScannedWindow("INBOX")
                 Filter(form, Sub(f) f.SenderFilterButton.PerformClick())
                 Assert.Equal({"alice@example.com", "bob@example.org", "alice@example.com"}, Ui.Column(form, 2))
                 Filter(form, Sub(f)
@@ -140,7 +132,7 @@ Public Class ExportAndFilterTests
     Public Sub ClosingTheWindowAsksAndNoKeepsItOpen()
         Ui.Run(
             Sub()
-                Dim form As MailDownloadForm = ScannedInbox()
+                Dim form As MailDownloadForm = Ui.ScannedWindow("INBOX")
                 Ui.Answer = DialogResult.No
                 form.Close()
                 Assert.False(form.IsDisposed)

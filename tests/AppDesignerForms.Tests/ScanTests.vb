@@ -1,13 +1,6 @@
 Imports System.Reflection
 
 Public Class ScanTests
-    Private Shared Function ScannedWindow(ParamArray folders As String()) As MailDownloadForm
-        Dim form As MailDownloadForm = Ui.OpenMainWindow()
-        Ui.Connect(form)
-        Ui.Scan(form, folders)
-        Return form
-    End Function
-
     <Fact>
     Public Sub ScanListsEachMailWithAttachmentsAsOneCheckedRow()
         Ui.Run(
@@ -34,7 +27,7 @@ Public Class ScanTests
     Public Sub ScanFindsTheFoldersOfTheSecondAndThirdLevel()
         Ui.Run(
             Sub()
-                Dim form As MailDownloadForm = ScannedWindow("Sent Mail")
+                Dim form As MailDownloadForm = Ui.ScannedWindow("Sent Mail")
                 Assert.Equal({"Re: Quarterly report", "Photos from the trip"}, Ui.Column(form, 4))
                 Assert.Equal({"Sent Mail", "Sent Mail"}, Ui.Column(form, 7))
                 form.btnClearEmails.PerformClick()
@@ -49,7 +42,9 @@ Public Class ScanTests
     Public Sub ScanWithNoFolderCheckedSaysSoAndAddsNoRow()
         Ui.Run(
             Sub()
-                Dim form As MailDownloadForm = ScannedWindow()
+                Dim form As MailDownloadForm = Ui.OpenMainWindow()
+                Ui.Connect(form)
+                Ui.Scan(form)
                 Assert.Equal({UiText.NoFolderSelected(), UiText.DoneMessage()}, Ui.Boxes)
                 Assert.Equal(0, form.lstMails.Items.Count)
                 Assert.Empty(Application.OpenForms.OfType(Of ProgressForm))
@@ -80,7 +75,7 @@ Public Class ScanTests
     Public Sub AColumnClickSortsTheRowsAndASecondReversesThem()
         Ui.Run(
             Sub()
-                Dim form As MailDownloadForm = ScannedWindow("INBOX")
+                Dim form As MailDownloadForm = Ui.ScannedWindow("INBOX")
                 Dim clickColumn = Sub(column As Integer) GetType(ListView).GetMethod("OnColumnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form.lstMails, {New ColumnClickEventArgs(column)})
                 clickColumn(4)
                 Assert.Equal({"Holiday photos", "Quarterly report", "Report draft"}, Ui.Column(form, 4))

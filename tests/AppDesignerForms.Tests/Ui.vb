@@ -143,6 +143,15 @@ Public Module Ui
         WaitUntil(Function() Boxes.Skip(boxesBefore).Contains(UiText.DoneMessage()))
     End Sub
 
+    ''' <summary>Opens the main window, connects and scans the named folders; the boxes so far are cleared.</summary>
+    Public Function ScannedWindow(ParamArray folders As String()) As MailDownloadForm
+        Dim form As MailDownloadForm = OpenMainWindow()
+        Connect(form)
+        Scan(form, folders)
+        Boxes.Clear()
+        Return form
+    End Function
+
     ''' <summary>Opens the download options, sets the target folder and presses Start.</summary>
     Public Sub Download(form As MailDownloadForm, target As String)
         form.btnSaveOption.PerformClick()
