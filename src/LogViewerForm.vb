@@ -29,11 +29,11 @@ Public Class LogViewerForm
         TotalLabel.Text = MailDownloadForm.SharedMessageRows.Count
     End Sub
     Sub AddLogRow(lst As ListView, PassVal1 As String, PassVal2 As String, PassVal3 As String, PassVal4 As String)
-        ' LoadLogFile runs on a worker thread, so the call is marshalled to the UI thread. Invoke
-        ' waits, so rows are added in log order.
+        ' LoadLogFile runs on a worker thread, so the call is marshalled to the UI thread through
+        ' the list whose InvokeRequired is asked. Invoke waits, so rows are added in log order.
         If lst.InvokeRequired Then
             Dim d As New AddLogRowHandler(AddressOf AddLogRow)
-            Invoke(d, New Object() {lst, PassVal1, PassVal2, PassVal3, PassVal4})
+            lst.Invoke(d, New Object() {lst, PassVal1, PassVal2, PassVal3, PassVal4})
         Else
             lst.Items.Add(PassVal1)
             lst.Items(LogListView.Items.Count - 1).SubItems.Add(PassVal2)

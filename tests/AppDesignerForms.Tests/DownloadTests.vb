@@ -94,11 +94,15 @@ Public Class DownloadTests
                                        log.Close()
                                        Return True
                                    End Function
-                form.btnLog.PerformClick()
                 Dim folder As String = Path.Combine(Target("out"), "Sent Mail", "tester@localhost")
-                Assert.Equal({"comments.txt|Saved|tester@localhost|" & folder, "report-annotated.pdf|Saved|tester@localhost|" & folder}, rows)
-                Assert.Equal({Color.MidnightBlue, Color.MidnightBlue}, colours)
-                Assert.Equal("2", total)
+                ' Each opening loads the rows again on its own worker thread.
+                For opening As Integer = 1 To 5
+                    rows = Nothing
+                    form.btnLog.PerformClick()
+                    Assert.Equal({"comments.txt|Saved|tester@localhost|" & folder, "report-annotated.pdf|Saved|tester@localhost|" & folder}, rows)
+                    Assert.Equal({Color.MidnightBlue, Color.MidnightBlue}, colours)
+                    Assert.Equal("2", total)
+                Next
             End Sub)
     End Sub
 
