@@ -288,8 +288,8 @@ Partial Public Class MailDownloadForm
 
     ''' <summary>
     ''' Connects and logs in with the same client that ExportMessages uses, saves the account when
-    ''' asked, and lists the server's folders three levels deep. Each node's Name is the folder's own
-    ''' name, which ExportMessages looks the folder up by.
+    ''' asked and not saved yet, and lists the server's folders three levels deep. Each node's Name
+    ''' is the folder's own name, which ExportMessages looks the folder up by.
     ''' </summary>
     Private Sub LoadFolders()
         Try
@@ -300,9 +300,13 @@ Partial Public Class MailDownloadForm
                 Return
             End If
             SetStatusItemText(StatusStrip1, 0, UiText.LoginSucceeded())
-            If chkSaveLogin.Checked Then
+            Dim accountsPath As String = AppDataDirectory & UiText.AccountsFile()
+            Dim savedAccounts() As String = If(System.IO.File.Exists(accountsPath), System.IO.File.ReadAllText(accountsPath).Split(DefaultFolderList, StringSplitOptions.RemoveEmptyEntries), New String() {})
+            ' A user name already in the file is not written again, so each user has one position
+            ' there, the one LoadSelectedAccount reads by the combo's index.
+            If chkSaveLogin.Checked AndAlso Not savedAccounts.Any(Function(account) account.Split(CredentialSeparator, StringSplitOptions.None)(0) = GetUserComboBox().Text) Then
                 System.IO.Directory.CreateDirectory(AppDataDirectory)
-                System.IO.File.AppendAllText(AppDataDirectory & UiText.AccountsFile(), GetUserComboBox().Text & UiText.CredentialSeparatorText() & GetPasswordTextBox().Text & UiText.AccountSeparator())
+                System.IO.File.AppendAllText(accountsPath, GetUserComboBox().Text & UiText.CredentialSeparatorText() & GetPasswordTextBox().Text & UiText.AccountSeparator())
             End If
             GetFolderTreeView().Invoke(New MethodInvoker(AddressOf GetFolderTreeView().Nodes.Clear))
             For Each folder As ImapX.Folder In _imapClient.Folders

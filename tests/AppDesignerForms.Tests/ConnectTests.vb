@@ -39,22 +39,31 @@ Public Class ConnectTests
     End Sub
 
     <Fact>
-    Public Sub ASavedLoginComesBackInANewWindowAndChoosingItFillsThePassword()
+    Public Sub SavedLoginsComeBackOnceEachInANewWindowAndChoosingOneFillsItsOwnPassword()
         Ui.Run(
             Sub()
                 Dim form As MailDownloadForm = Ui.OpenMainWindow()
                 form.chkSaveLogin.Checked = True
+                ' tester is saved twice, then second once.
                 Ui.Connect(form)
-                Ui.WaitUntil(Function() File.Exists(MailDownloadForm.AppDataDirectory & UiText.AccountsFile()))
+                form.blnClose.PerformClick()
+                Ui.Connect(form)
+                form.blnClose.PerformClick()
+                form.txtLogin.Text = "second"
+                form.txtPassword.Text = "other"
+                form.btnGetFolders.PerformClick()
+                Ui.WaitUntil(Function() form.TreeView1.Nodes.Count > 0)
                 form.Dispose()
 
                 form = Ui.OpenMainWindow()
-                Assert.Equal({"tester"}, form.txtLogin.Items.Cast(Of String))
-                Assert.Equal("tester", form.txtLogin.Text)
-                Assert.Equal("secret", form.txtPassword.Text)
-                form.txtPassword.Text = ""
+                Assert.Equal({"tester", "second"}, form.txtLogin.Items.Cast(Of String))
+                Assert.Equal("second", form.txtLogin.Text)
+                Assert.Equal("other", form.txtPassword.Text)
                 form.txtLogin.SelectedIndex = 0
                 Assert.Equal("secret", form.txtPassword.Text)
+                form.txtLogin.SelectedIndex = 1
+                Assert.Equal("other", form.txtPassword.Text)
+                Assert.Empty(Ui.Boxes)
             End Sub)
     End Sub
 

@@ -2,7 +2,7 @@
 # Local IMAP test server (Dovecot, IMAPS on 127.0.0.1:993, self-made CA trusted system-wide + Mono).
 # Usage: tests/mailserver/start.sh  (as root; idempotent: stops a running instance and re-seeds the mail)
 #        tests/mailserver/stop.sh
-# Account: tester / secret.   Temp folder: /tmp/imaptest (override with IMAPTEST_DIR).
+# Accounts: tester / secret (the seed below), second / other (no mail).   Temp folder: /tmp/imaptest (override with IMAPTEST_DIR).
 # CA: /tmp/imaptest/certs/ca.crt, installed as /usr/local/share/ca-certificates/imaptest-ca.crt.
 # Log: /tmp/imaptest/dovecot.log
 #
@@ -69,7 +69,7 @@ if command -v certmgr >/dev/null && ! certmgr -list -c -m Trust 2>/dev/null | gr
 fi
 
 # --- Dovecot config ---
-printf 'tester:{PLAIN}secret:::::\n' > "$T/users"
+printf 'tester:{PLAIN}secret:::::\nsecond:{PLAIN}other:::::\n' > "$T/users"
 chown root:dovecot "$T/users"; chmod 640 "$T/users"
 cat > "$CONF" <<CONFEOF
 base_dir = $T/run
