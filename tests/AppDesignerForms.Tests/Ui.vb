@@ -129,18 +129,24 @@ Public Module Ui
         Dim boxesBefore As Integer = Boxes.Count
         form.btnGetFolders.PerformClick()
         WaitUntil(Function() Boxes.Count > boxesBefore OrElse {"INBOX", "2024", "Sent Mail"}.All(Function(name) form.TreeView1.Nodes.Find(name, True).Length > 0))
+        ' An answered box closes on the loader's own thread, and Mono's X11 driver can hang for good
+        ' if a window is made meanwhile.
+        WaitUntil(Function() Not Application.OpenForms.Cast(Of Form).Any(Function(f) f.GetType().Name = "MessageBoxForm"))
         ' The loader may still be asking for the last folder's subfolders.
         Pump(300)
     End Sub
 
-    ''' <summary>Checks the named folders and presses Scan; waits for the done message.</summary>
+    ''' <summary>Checks the named folders and presses Scan; waits until the worker has closed its done message.</summary>
     Public Sub Scan(form As MailDownloadForm, ParamArray folders As String())
         For Each name As String In folders
             form.TreeView1.Nodes.Find(name, True)(0).Checked = True
         Next
         Dim boxesBefore As Integer = Boxes.Count
         form.btnStart.PerformClick()
-        WaitUntil(Function() Boxes.Skip(boxesBefore).Contains(UiText.DoneMessage()))
+        ' The worker marks the scan finished after its done box has closed on that thread; the
+        ' window's close and Mono's X11 driver rely on that.
+        Dim finished As FieldInfo = GetType(MailDownloadForm).GetField("_isFinished", BindingFlags.NonPublic Or BindingFlags.Instance)
+        WaitUntil(Function() Boxes.Skip(boxesBefore).Contains(UiText.DoneMessage()) AndAlso CBool(finished.GetValue(form)))
     End Sub
 
     ''' <summary>Opens the main window, connects and scans the named folders; the boxes so far are cleared.</summary>
