@@ -300,13 +300,15 @@ Partial Public Class MailDownloadForm
                 Return
             End If
             SetStatusItemText(StatusStrip1, 0, UiText.LoginSucceeded())
-            Dim accountsPath As String = AppDataDirectory & UiText.AccountsFile()
-            Dim savedAccounts() As String = If(System.IO.File.Exists(accountsPath), System.IO.File.ReadAllText(accountsPath).Split(DefaultFolderList, StringSplitOptions.RemoveEmptyEntries), New String() {})
-            ' A user name already in the file is not written again, so each user has one position
-            ' there, the one LoadSelectedAccount reads by the combo's index.
-            If chkSaveLogin.Checked AndAlso Not savedAccounts.Any(Function(account) account.Split(CredentialSeparator, StringSplitOptions.None)(0) = GetUserComboBox().Text) Then
-                System.IO.Directory.CreateDirectory(AppDataDirectory)
-                System.IO.File.AppendAllText(accountsPath, GetUserComboBox().Text & UiText.CredentialSeparatorText() & GetPasswordTextBox().Text & UiText.AccountSeparator())
+            If chkSaveLogin.Checked Then
+                Dim accountsPath As String = AppDataDirectory & UiText.AccountsFile()
+                Dim savedAccounts() As String = If(System.IO.File.Exists(accountsPath), System.IO.File.ReadAllText(accountsPath).Split(DefaultFolderList, StringSplitOptions.RemoveEmptyEntries), New String() {})
+                ' A user name already in the file is not written again, so each user has one
+                ' position there, the one LoadSelectedAccount reads by the combo's index.
+                If Not savedAccounts.Any(Function(account) account.Split(CredentialSeparator, StringSplitOptions.None)(0) = GetUserComboBox().Text) Then
+                    System.IO.Directory.CreateDirectory(AppDataDirectory)
+                    System.IO.File.AppendAllText(accountsPath, GetUserComboBox().Text & UiText.CredentialSeparatorText() & GetPasswordTextBox().Text & UiText.AccountSeparator())
+                End If
             End If
             GetFolderTreeView().Invoke(New MethodInvoker(AddressOf GetFolderTreeView().Nodes.Clear))
             For Each folder As ImapX.Folder In _imapClient.Folders
