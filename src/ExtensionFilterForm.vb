@@ -44,8 +44,8 @@ Public Class ExtensionFilterForm
 
 
     Private Sub btnAttachFilterApply_Click(sender As Object, e As EventArgs) Handles ApplyFilterButton.Click
-        ' This appends without clearing SelectedFolders first. Entries from an earlier Apply stay
-        ' unless Remove All was used.
+        ' SelectedFolders is filled afresh, so it holds just the listed extensions, once each.
+        MailDownloadForm.SelectedFolders.Clear()
         For Each set1 As ListViewItem In DownloadExtensionList.Items
             MailDownloadForm.SelectedFolders.Add(set1.Text)
         Next

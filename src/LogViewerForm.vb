@@ -26,11 +26,12 @@ Public Class LogViewerForm
         For Each item In MailDownloadForm.SharedMessageRows
             AddLogRow(LogListView, item(0), item(1), item(2), item(3))
         Next
-        TotalLabel.Text = MailDownloadForm.SharedMessageRows.Count
+        Me.Invoke(New MethodInvoker(Sub() TotalLabel.Text = MailDownloadForm.SharedMessageRows.Count))
     End Sub
     Sub AddLogRow(lst As ListView, PassVal1 As String, PassVal2 As String, PassVal3 As String, PassVal4 As String)
         ' LoadLogFile runs on a worker thread, so the call is marshalled to the UI thread through
-        ' the list whose InvokeRequired is asked. Invoke waits, so rows are added in log order.
+        ' the list whose InvokeRequired is asked, as the total is through the form. Invoke waits,
+        ' so rows are added in log order.
         If lst.InvokeRequired Then
             Dim d As New AddLogRowHandler(AddressOf AddLogRow)
             lst.Invoke(d, New Object() {lst, PassVal1, PassVal2, PassVal3, PassVal4})

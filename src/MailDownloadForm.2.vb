@@ -100,24 +100,26 @@ Partial Public Class MailDownloadForm
 
                         Try
                             ' Path.GetFileName drops any directory part of the name the server
-                            ' sent.
+                            ' sent. A name already saved there goes to a numbered folder of its
+                            ' own; the mail's other attachments stay in the export folder.
                             Dim attachmentName As String = Path.GetFileName(singleAttachment.FileName)
+                            Dim saveFolder As String = _exportPath
                             If IO.File.Exists(_exportPath + UiText.PathSeparator() + attachmentName) Then
-                                _exportPath += UiText.PathSeparator() + attachmentName + UiText.DuplicateFileSuffix() + _attachmentCounter.ToString
-                                Directory.CreateDirectory(_exportPath)
+                                saveFolder = _exportPath + UiText.PathSeparator() + attachmentName + UiText.DuplicateFileSuffix() + _attachmentCounter.ToString
+                                Directory.CreateDirectory(saveFolder)
                             End If
                             ' If the file would land outside the export folder, the IOException is
                             ' caught below and the attachment is recorded as failed rather than
                             ' written.
-                            If Not IsWithinFolder(_exportPath, Path.Combine(_exportPath, attachmentName)) Then
+                            If Not IsWithinFolder(saveFolder, Path.Combine(saveFolder, attachmentName)) Then
                                 Throw New IOException()
                             End If
                             singleAttachment.Download()
-                            singleAttachment.Save(_exportPath, attachmentName)
+                            singleAttachment.Save(saveFolder, attachmentName)
 
                             ' Rows are four strings: original file name, status, sender, and
                             ' target folder.
-                            SharedMessageRows.Add(New String() {singleAttachment.FileName, UiText.StatusSaved(), senderAddress, _exportPath})
+                            SharedMessageRows.Add(New String() {singleAttachment.FileName, UiText.StatusSaved(), senderAddress, saveFolder})
 
                             If AppSettings.IsRegistered = False Then
                                 ' For unregistered copies the limit is 20. This Exit For leaves
@@ -143,13 +145,19 @@ Partial Public Class MailDownloadForm
                             If Path.GetExtension(singleAttachment.FileName) = ext Then
                                 Try
 
+                                    ' As above, a name already saved there goes to a numbered folder of its own.
                                     Dim attachmentName As String = Path.GetFileName(singleAttachment.FileName)
-                                    If Not IsWithinFolder(_exportPath, Path.Combine(_exportPath, attachmentName)) Then
+                                    Dim saveFolder As String = _exportPath
+                                    If IO.File.Exists(_exportPath + UiText.PathSeparator() + attachmentName) Then
+                                        saveFolder = _exportPath + UiText.PathSeparator() + attachmentName + UiText.DuplicateFileSuffix() + _attachmentCounter.ToString
+                                        Directory.CreateDirectory(saveFolder)
+                                    End If
+                                    If Not IsWithinFolder(saveFolder, Path.Combine(saveFolder, attachmentName)) Then
                                         Throw New IOException()
                                     End If
                                     singleAttachment.Download()
-                                    singleAttachment.Save(_exportPath, attachmentName)
-                                    SharedMessageRows.Add(New String() {singleAttachment.FileName, UiText.StatusSaved(), senderAddress, _exportPath})
+                                    singleAttachment.Save(saveFolder, attachmentName)
+                                    SharedMessageRows.Add(New String() {singleAttachment.FileName, UiText.StatusSaved(), senderAddress, saveFolder})
 
                                     If AppSettings.IsRegistered = False Then
                                         If _currentTotal >= 20 Then
@@ -265,17 +273,18 @@ Partial Public Class MailDownloadForm
 
                         Try
                             Dim attachmentName As String = Path.GetFileName(singleAttachment.FileName)
+                            Dim saveFolder As String = _exportPath
                             If IO.File.Exists(_exportPath + UiText.PathSeparator() + attachmentName) Then
-                                _exportPath += UiText.PathSeparator() + attachmentName + UiText.DuplicateFileSuffix() + _attachmentCounter.ToString
-                                Directory.CreateDirectory(_exportPath)
+                                saveFolder = _exportPath + UiText.PathSeparator() + attachmentName + UiText.DuplicateFileSuffix() + _attachmentCounter.ToString
+                                Directory.CreateDirectory(saveFolder)
                             End If
-                            If Not IsWithinFolder(_exportPath, Path.Combine(_exportPath, attachmentName)) Then
+                            If Not IsWithinFolder(saveFolder, Path.Combine(saveFolder, attachmentName)) Then
                                 Throw New IOException()
                             End If
                             singleAttachment.Download()
-                            singleAttachment.Save(_exportPath, attachmentName)
+                            singleAttachment.Save(saveFolder, attachmentName)
 
-                            SharedMessageRows.Add(New String() {singleAttachment.FileName, UiText.StatusSaved(), fValue, _exportPath})
+                            SharedMessageRows.Add(New String() {singleAttachment.FileName, UiText.StatusSaved(), fValue, saveFolder})
 
                             If AppSettings.IsRegistered = False Then
                                 If _currentTotal >= 20 Then
@@ -295,13 +304,19 @@ Partial Public Class MailDownloadForm
                             If Path.GetExtension(singleAttachment.FileName) = ext Then
                                 Try
 
+                                    ' As above, a name already saved there goes to a numbered folder of its own.
                                     Dim attachmentName As String = Path.GetFileName(singleAttachment.FileName)
-                                    If Not IsWithinFolder(_exportPath, Path.Combine(_exportPath, attachmentName)) Then
+                                    Dim saveFolder As String = _exportPath
+                                    If IO.File.Exists(_exportPath + UiText.PathSeparator() + attachmentName) Then
+                                        saveFolder = _exportPath + UiText.PathSeparator() + attachmentName + UiText.DuplicateFileSuffix() + _attachmentCounter.ToString
+                                        Directory.CreateDirectory(saveFolder)
+                                    End If
+                                    If Not IsWithinFolder(saveFolder, Path.Combine(saveFolder, attachmentName)) Then
                                         Throw New IOException()
                                     End If
                                     singleAttachment.Download()
-                                    singleAttachment.Save(_exportPath, attachmentName)
-                                    SharedMessageRows.Add(New String() {singleAttachment.FileName, UiText.StatusSaved(), fValue, _exportPath})
+                                    singleAttachment.Save(saveFolder, attachmentName)
+                                    SharedMessageRows.Add(New String() {singleAttachment.FileName, UiText.StatusSaved(), fValue, saveFolder})
 
                                     If AppSettings.IsRegistered = False Then
                                         If _currentTotal >= 20 Then
@@ -510,22 +525,26 @@ Partial Public Class MailDownloadForm
                         ' The file is opened for append, so exporting to an existing file adds to
                         ' it, header included.
                         writer = My.Computer.FileSystem.OpenTextFileWriter(filePath, True)
-                        ' Full rows take columns 2, 3 and 4. The other mode keeps only distinct
-                        ' values of column 2, in first-seen order and compared with case.
-                        If ConnectionActive Then
-                            writer.WriteLine(UiText.ExportHeaderFormat(), UiText.ExportHeaderColumnA(), UiText.ExportHeaderColumnB())
-                            For Each item As ListViewItem In GetMessagesList().Items
-                                writer.WriteLine(String.Format(item.SubItems(2).Text) + UiText.TextColumnSeparator() + String.Format(item.SubItems(3).Text) + UiText.TextColumnSeparator() + String.Format(item.SubItems(4).Text))
-                            Next
-                        Else
-                            For Each item As ListViewItem In GetMessagesList().Items
-                                If Not exportedAddresses.Contains(item.SubItems(2).Text) Then
-                                    exportedAddresses.Add(item.SubItems(2).Text)
-                                    writer.WriteLine(String.Format(item.SubItems(2).Text))
-                                End If
-                            Next
-                        End If
-                        writer.Close()
+                        ' The Using block closes the file also when a write fails.
+                        Using writer
+                            ' Full rows take columns 2, 3 and 4. The other mode keeps only distinct
+                            ' values of column 2, in first-seen order and compared with case. The
+                            ' cells are written as they are, so braces in a subject stay text.
+                            If ConnectionActive Then
+                                writer.WriteLine(UiText.ExportHeaderFormat(), UiText.ExportHeaderColumnA(), UiText.ExportHeaderColumnB())
+                                For Each item As ListViewItem In GetMessagesList().Items
+                                    writer.WriteLine(item.SubItems(2).Text + UiText.TextColumnSeparator() + item.SubItems(3).Text + UiText.TextColumnSeparator() + item.SubItems(4).Text)
+                                Next
+                            Else
+                                For Each item As ListViewItem In GetMessagesList().Items
+                                    If Not exportedAddresses.Contains(item.SubItems(2).Text) Then
+                                        exportedAddresses.Add(item.SubItems(2).Text)
+                                        writer.WriteLine(item.SubItems(2).Text)
+                                    End If
+                                Next
+                            End If
+                            writer.Close()
+                        End Using
                         MsgBox(UiText.ExportCompleted())
                     Else
                         filePath = saveDialog.FileName
@@ -547,8 +566,10 @@ Partial Public Class MailDownloadForm
                                 End If
                             Next
                         End If
-                        writer.Write(builder.ToString())
-                        writer.Close()
+                        Using writer
+                            writer.Write(builder.ToString())
+                            writer.Close()
+                        End Using
                         MsgBox(UiText.ExportCompleted())
                     End If
                 End If
@@ -673,9 +694,9 @@ Partial Public Class MailDownloadForm
         Dim invertSepArr As String()
 
         For Each item As ListViewItem In GetMessagesList().Items
-            ' Each row must have at least seven subitems, or this throws. The snapshot is taken
-            ' because the list is rebuilt from it.
-            y.Add(New String() {item.SubItems(0).Text, item.SubItems(1).Text, item.SubItems(2).Text, item.SubItems(3).Text, item.SubItems(4).Text, item.SubItems(5).Text, item.SubItems(6).Text})
+            ' Each row must have eight subitems, or this throws. The snapshot, key included, is
+            ' taken because the list is rebuilt from it.
+            y.Add(New String() {item.SubItems(0).Text, item.SubItems(1).Text, item.SubItems(2).Text, item.SubItems(3).Text, item.SubItems(4).Text, item.SubItems(5).Text, item.SubItems(6).Text, item.SubItems(7).Text, item.Name})
         Next
 
         'remove all items from listview
@@ -697,7 +718,7 @@ Partial Public Class MailDownloadForm
                 For s = 0 To allArr.Length - 1
                     ' Column 2 is matched by suffix with EndsWith, which is case-sensitive.
                     If y(x)(2).EndsWith(allArr(s)) Then
-                        GetMessagesList().Items.Add(y(x)(0))
+                        GetMessagesList().Items.Add(y(x)(8), y(x)(0), 0)
                         ' invert is the index of the row just added, since the list was empty
                         ' before this pass.
                         GetMessagesList().Items.Item(invert).SubItems.Add(y(x)(1))
@@ -706,6 +727,7 @@ Partial Public Class MailDownloadForm
                         GetMessagesList().Items.Item(invert).SubItems.Add(y(x)(4))
                         GetMessagesList().Items.Item(invert).SubItems.Add(y(x)(5))
                         GetMessagesList().Items.Item(invert).SubItems.Add(y(x)(6))
+                        GetMessagesList().Items.Item(invert).SubItems.Add(y(x)(7))
                         invert = invert + 1
                         ' Stopping at the first match keeps a row from being added once per
                         ' matching entry.
@@ -721,13 +743,14 @@ Partial Public Class MailDownloadForm
                     ' A row is added when it ends with none of the entries. Exit For keeps it from
                     ' being added more than once.
                     If Not invertSepArr.Any(Function(entry) y(x)(2).EndsWith(entry)) Then
-                        GetMessagesList().Items.Add(y(x)(0))
+                        GetMessagesList().Items.Add(y(x)(8), y(x)(0), 0)
                         GetMessagesList().Items.Item(invert).SubItems.Add(y(x)(1))
                         GetMessagesList().Items.Item(invert).SubItems.Add(y(x)(2))
                         GetMessagesList().Items.Item(invert).SubItems.Add(y(x)(3))
                         GetMessagesList().Items.Item(invert).SubItems.Add(y(x)(4))
                         GetMessagesList().Items.Item(invert).SubItems.Add(y(x)(5))
                         GetMessagesList().Items.Item(invert).SubItems.Add(y(x)(6))
+                        GetMessagesList().Items.Item(invert).SubItems.Add(y(x)(7))
                         invert = invert + 1
                         Exit For
                     End If
@@ -746,7 +769,7 @@ Partial Public Class MailDownloadForm
         Dim y As New List(Of String())
 
         For Each item As ListViewItem In GetMessagesList().Items
-            y.Add(New String() {item.SubItems(0).Text, item.SubItems(1).Text, item.SubItems(2).Text, item.SubItems(3).Text, item.SubItems(4).Text, item.SubItems(5).Text, item.SubItems(6).Text})
+            y.Add(New String() {item.SubItems(0).Text, item.SubItems(1).Text, item.SubItems(2).Text, item.SubItems(3).Text, item.SubItems(4).Text, item.SubItems(5).Text, item.SubItems(6).Text, item.SubItems(7).Text, item.Name})
         Next
 
         'remove all items from listview
@@ -765,13 +788,14 @@ Partial Public Class MailDownloadForm
             ' Only rows for which ImapValidator returns True for column 2, given both entry lists,
             ' are put back.
             If ImapValidator(item(2), allArr, invertSepArr) = True Then
-                GetMessagesList().Items.Add(item(0))
+                GetMessagesList().Items.Add(item(8), item(0), 0)
                 GetMessagesList().Items.Item(invert).SubItems.Add(item(1))
                 GetMessagesList().Items.Item(invert).SubItems.Add(item(2))
                 GetMessagesList().Items.Item(invert).SubItems.Add(item(3))
                 GetMessagesList().Items.Item(invert).SubItems.Add(item(4))
                 GetMessagesList().Items.Item(invert).SubItems.Add(item(5))
                 GetMessagesList().Items.Item(invert).SubItems.Add(item(6))
+                GetMessagesList().Items.Item(invert).SubItems.Add(item(7))
                 invert = invert + 1
             End If
         Next

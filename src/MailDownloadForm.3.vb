@@ -222,8 +222,9 @@ Partial Public Class MailDownloadForm
         If obj_listview.InvokeRequired Then
             obj_listview.Invoke(New AddMessageRowHandler(AddressOf AddMessageRow), New Object() {obj_listview, result, result2, result3, result4, result5, result6, result7})
         Else
-            ' The row is keyed by the UId, which BuildDownloadPath looks the row up by.
-            Dim row As ListViewItem = obj_listview.Items.Add(result6, (obj_listview.Items.Count + 1).ToString, 0)
+            ' The row is keyed by folder and UId, as _messageCache is; BuildDownloadPath looks the
+            ' row up by that key.
+            Dim row As ListViewItem = obj_listview.Items.Add(result7 & UiText.Slash() & result6, (obj_listview.Items.Count + 1).ToString, 0)
             row.SubItems.AddRange(New String() {result, result2, result3, result4, result5, result6, result7})
             row.Checked = True
             GetStatusLabel().Text = (Convert.ToInt32(GetStatusLabel().Text) + Convert.ToInt32(result)).ToString

@@ -144,7 +144,7 @@ Partial Public Class MailDownloadForm
                                     If grandchildNode.Checked Then
                                         FoundFolder = True
                                         Try
-                                            MessageList = _imapClient.Folders(node.Name).SubFolders(childNode.Name).SubFolders(grandchildNode.Name).Search(UiText.DefaultSearchQuery(), MessageFetchMode.None, -1)
+                                            MessageList = _imapClient.Folders(node.Name).SubFolders(childNode.Name).SubFolders(grandchildNode.Name).Search(_searchQuery, MessageFetchMode.None, -1)
                                             _maxMessages = MessageList.Count()
                                             If _progressForm.InvokeRequired Then _progressForm.Invoke(New System.Windows.Forms.MethodInvoker(AddressOf UpdateProgressLabel)) Else UpdateProgressLabel()
                                             folderName = grandchildNode.Name
@@ -257,18 +257,19 @@ Partial Public Class MailDownloadForm
     End Sub
 
     ''' <summary>
-    ''' Records only messages that have at least one attachment. Dictionary.Add throws on a UId
-    ''' already in _messageCache. The caller's handler swallows that, so no row is added for the
-    ''' message.
+    ''' Records only messages that have at least one attachment, keyed by folder and UId, since
+    ''' UIds repeat across folders. Dictionary.Add throws on a message already in _messageCache.
+    ''' The caller's handler swallows that, so a scan again adds no second row for the message.
     ''' </summary>
     Public Sub SaveMessage(ByVal messagexIndex As Message, ByVal folderName As String)
 
         Dim i As Integer = messagexIndex.Attachments.Count()
         _attachmentCount = 0
         If i > 0 Then
-            _messageCache.Add(messagexIndex.UId.ToString, messagexIndex)
-            ' The label must hold an integer, or Convert.ToInt32 throws and the row is skipped.
-            GetMessageCountLabel().Text = (Convert.ToInt32(GetMessageCountLabel().Text) + 1).ToString
+            _messageCache.Add(folderName & UiText.Slash() & messagexIndex.UId.ToString, messagexIndex)
+            ' The label must hold an integer, or Convert.ToInt32 throws and the row is skipped. The
+            ' scan runs on a worker thread, so the label is set on the list's thread.
+            GetMessagesList().Invoke(New MethodInvoker(Sub() GetMessageCountLabel().Text = (Convert.ToInt32(GetMessageCountLabel().Text) + 1).ToString))
             _serverHost = UiText.ProcessingMessage()
             If _progressForm.InvokeRequired Then
                 _progressForm.Invoke(New System.Windows.Forms.MethodInvoker(AddressOf UpdateProgressText))
@@ -288,13 +289,12 @@ Partial Public Class MailDownloadForm
 
             Dim strReceiver As String = UiText.Blank()
             If messagexIndex.[To] IsNot Nothing Then
-                ' One recipient gives the bare address. With more than one, every address is
-                ' followed by UiText.Comma(), including the last. For example, two recipients give
-                ' "a,b" plus a trailing separator.
+                ' One recipient gives the bare address. With more than one, every address but the
+                ' last is followed by UiText.Comma(). For example, two recipients give "a,b".
                 For p = 0 To messagexIndex.[To].Count - 1
                     If p = 0 And messagexIndex.[To].Count - 1 = 0 Then
                         strReceiver = messagexIndex.[To].Item(p).Address
-                    ElseIf p = 0 And messagexIndex.[To].Count - 1 = p Then
+                    ElseIf messagexIndex.[To].Count - 1 = p Then
                         strReceiver += messagexIndex.[To].Item(p).Address
                     Else
                         strReceiver += messagexIndex.[To].Item(p).Address & UiText.Comma()
@@ -452,6 +452,9 @@ Partial Public Class MailDownloadForm
             Dim result As MsgBoxResult = MsgBox(UiText.ConfirmStop(), MsgBoxStyle.YesNo)
             If result = MsgBoxResult.Yes Then
                 _isFinished = True
+                ' The running worker stops at its next cancel check instead of going on without a
+                ' client.
+                _cancelRequested = True
                 If _imapClient IsNot Nothing Then
                     ' Logout comes before Disconnect, because the session must be authenticated to
                     ' log out. Setting the client to Nothing makes the next export create a new
@@ -474,7 +477,7 @@ Partial Public Class MailDownloadForm
         Dim listViewItem As System.Windows.Forms.ListViewItem
         For Each listViewItem In GetMessagesListView().CheckedItems
 
-            _checkedFolderNames.Add(listViewItem.SubItems(6).Text)
+            _checkedFolderNames.Add(listViewItem.SubItems(7).Text & UiText.Slash() & listViewItem.SubItems(6).Text)
         Next
     End Sub
 
@@ -625,7 +628,7 @@ Partial Public Class MailDownloadForm
             _basePath = _folderBrowser.SelectedPath
             _basePath += UiText.Slash() & GetMessagesListView().Items(_currentFolder2).SubItems(7).Text
 
-            If Directory.Exists(_exportPath) = False Then
+            If Directory.Exists(_basePath) = False Then
                 Directory.CreateDirectory(_basePath)
             End If
         Catch ex As Exception

@@ -47,6 +47,16 @@ Public Class DownloadTests
                                       dialog.CancelFilterButton.PerformClick()
                                   End Sub)
                 Assert.Equal({".pdf", ".txt"}, MailDownloadForm.SelectedFolders)
+                ' A second Apply holds just what the list shows then, each once.
+                Dim listed As String() = Nothing
+                ChooseTypes(form, Sub(dialog)
+                                      dialog.DownloadExtensionList.Items(".pdf").Selected = True
+                                      dialog.RemoveButton.PerformClick()
+                                      dialog.ApplyFilterButton.PerformClick()
+                                      listed = dialog.DownloadExtensionList.Items.Cast(Of ListViewItem).Select(Function(item) item.Text).ToArray()
+                                  End Sub)
+                Assert.Contains(".txt", listed)
+                Assert.Equal(listed, MailDownloadForm.SelectedFolders)
             End Sub)
     End Sub
 
@@ -54,19 +64,26 @@ Public Class DownloadTests
     Public Sub DownloadSavesTheAttachmentsOfTheCheckedMailsInAFolderPerSender()
         Ui.Run(
             Sub()
+                ' Work's UIds 1 and 2 are those of two INBOX mails too.
                 Dim form As MailDownloadForm = Ui.ScannedWindow("INBOX")
+                Ui.Scan(form, "Work")
+                Ui.Boxes.Clear()
                 form.chkEmailWise.Checked = True
                 Ui.Download(form, Target("out"))
                 Assert.Equal({UiText.TrialLimitNotice()}, Ui.Boxes)
-                ' The second report.pdf of the same sender goes to the numbered folder the code makes,
-                ' and the rest of that mail follows it there.
+                ' The second report.pdf of the same sender goes to a numbered folder of its own; the
+                ' rest of that mail stays in the sender's folder.
                 Assert.Equal({
+                    "INBOX/alice@example.com/notes.txt",
                     "INBOX/alice@example.com/report.pdf",
-                    "INBOX/alice@example.com/report.pdf_5/notes.txt",
                     "INBOX/alice@example.com/report.pdf_5/report.pdf",
                     "INBOX/alice@example.com/summary.txt",
                     "INBOX/bob@example.org/beach.jpg",
-                    "INBOX/bob@example.org/sunset.jpg"}, Ui.FilesUnder(Target("out")))
+                    "INBOX/bob@example.org/sunset.jpg",
+                    "Work/bob@example.org/budget-notes.txt",
+                    "Work/bob@example.org/budget.pdf",
+                    "Work/carol@example.net/agenda.pdf",
+                    "Work/carol@example.net/map.jpg"}, Ui.FilesUnder(Target("out")))
                 Assert.Equal("content of report.pdf (Quarterly report)" & vbLf, File.ReadAllText(Path.Combine(Target("out"), "INBOX", "alice@example.com", "report.pdf")))
                 Assert.Equal("content of report.pdf (Report draft)" & vbLf, File.ReadAllText(Path.Combine(Target("out"), "INBOX", "alice@example.com", "report.pdf_5", "report.pdf")))
                 Assert.False(form.pnlSaveOption.Visible)
@@ -122,9 +139,9 @@ Public Class DownloadTests
     Public Sub AppliedTypesLimitTheDownloadToThoseTypes()
         Ui.Run(
             Sub()
-                Dim form As MailDownloadForm = Ui.ScannedWindow("Projects")
+                Dim form As MailDownloadForm = Ui.ScannedWindow("INBOX")
                 ChooseTypes(form, Sub(dialog)
-                                      dialog.ExtensionTextBox.Text = ".jpg"
+                                      dialog.ExtensionTextBox.Text = ".jpg, .pdf"
                                       dialog.AddExtensionButton.PerformClick()
                                       dialog.ApplyFilterButton.PerformClick()
                                   End Sub)
@@ -132,7 +149,8 @@ Public Class DownloadTests
                 form.chkAttach.Checked = False
                 form.chkApplyFilter.Checked = True
                 Ui.Download(form, Target("out"))
-                Assert.Equal({"Projects/alice@example.com/logo.jpg", "Projects/carol@example.net/mockup1.jpg", "Projects/carol@example.net/mockup2.jpg"}, Ui.FilesUnder(Target("out")))
+                ' Alice's second report.pdf does not replace her first.
+                Assert.Equal({"INBOX/alice@example.com/report.pdf", "INBOX/alice@example.com/report.pdf_5/report.pdf", "INBOX/bob@example.org/beach.jpg", "INBOX/bob@example.org/sunset.jpg"}, Ui.FilesUnder(Target("out")))
             End Sub)
     End Sub
 

@@ -35,17 +35,21 @@ Public Class ExportAndFilterTests
         Ui.Run(
             Sub()
                 Dim form As MailDownloadForm = Ui.ScannedWindow("INBOX")
+                Ui.Scan(form, "Work")
+                Ui.Boxes.Clear()
                 AppSettings.IsRegistered = True
                 Dim text As String = Path.Combine(Ui.DataFolder, "senders.txt")
                 Export(form, True, 0, text)
                 Assert.Equal({
                     "From" & vbTab & "To" & vbTab & "Subject",
                     "alice@example.com" & vbTab & "tester@localhost" & vbTab & "Quarterly report",
-                    "bob@example.org" & vbTab & "tester@localhost,carol@example.net," & vbTab & "Holiday photos",
-                    "alice@example.com" & vbTab & "tester@localhost" & vbTab & "Report draft"}, File.ReadAllLines(text))
+                    "bob@example.org" & vbTab & "tester@localhost,carol@example.net" & vbTab & "Holiday photos",
+                    "alice@example.com" & vbTab & "tester@localhost" & vbTab & "Report draft",
+                    "bob@example.org" & vbTab & "tester@localhost" & vbTab & "Budget 2024",
+                    "carol@example.net" & vbTab & "tester@localhost" & vbTab & "Team offsite {Sep 18}"}, File.ReadAllLines(text))
                 Dim csv As String = Path.Combine(Ui.DataFolder, "senders.csv")
                 Export(form, False, 1, csv)
-                Assert.Equal({"alice@example.com", "bob@example.org"}, File.ReadAllLines(csv))
+                Assert.Equal({"alice@example.com", "bob@example.org", "carol@example.net"}, File.ReadAllLines(csv))
                 Assert.Equal({UiText.ExportCompleted(), UiText.ExportCompleted()}, Ui.Boxes)
 
                 ' Cancel in the export options writes nothing.
@@ -115,6 +119,15 @@ Public Class ExportAndFilterTests
                              End Sub)
                 Assert.Equal({"alice@example.com", "alice@example.com"}, Ui.Column(form, 2))
                 Assert.Equal({"Quarterly report", "Report draft"}, Ui.Column(form, 4))
+                ' The kept rows still download into their folder's own subfolder.
+                For Each row As ListViewItem In form.lstMails.Items
+                    row.Checked = True
+                Next
+                form.chkEmailWise.Checked = True
+                Ui.Download(form, Path.Combine(Ui.DataFolder, "out"))
+                Dim saved As String() = Ui.FilesUnder(Path.Combine(Ui.DataFolder, "out"))
+                Assert.Equal(4, saved.Length)
+                Assert.All(saved, Sub(f) Assert.StartsWith("INBOX/alice@example.com/", f))
             End Sub)
     End Sub
 

@@ -12,10 +12,10 @@ Public Class ScanTests
                 Dim rows = form.lstMails.Items.Cast(Of ListViewItem).Select(Function(row) String.Join("|", row.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(cell) cell.Text))).ToArray()
                 Assert.Equal({
                     "1|2|alice@example.com|tester@localhost|Quarterly report|" & CStr(New DateTime(2025, 3, 14, 9, 30, 0)) & "|1|INBOX",
-                    "2|2|bob@example.org|tester@localhost,carol@example.net,|Holiday photos|" & CStr(New DateTime(2024, 11, 2, 16, 45, 0)) & "|2|INBOX",
+                    "2|2|bob@example.org|tester@localhost,carol@example.net|Holiday photos|" & CStr(New DateTime(2024, 11, 2, 16, 45, 0)) & "|2|INBOX",
                     "3|2|alice@example.com|tester@localhost|Report draft|" & CStr(New DateTime(2024, 6, 5, 8, 15, 0)) & "|4|INBOX"}, rows)
                 Assert.All(form.lstMails.Items.Cast(Of ListViewItem), Sub(row) Assert.True(row.Checked))
-                Assert.Equal("4", form.lstMails.Items("4").SubItems(6).Text)
+                Assert.Equal("4", form.lstMails.Items("INBOX" & UiText.Slash() & "4").SubItems(6).Text)
                 Assert.Equal("3", form.lblAttachEmail.Text)
                 Assert.Equal("6", form.lblAttachment.Text)
                 Assert.Equal({UiText.DoneMessage()}, Ui.Boxes)
@@ -35,6 +35,9 @@ Public Class ScanTests
                 Ui.Scan(form, "2024")
                 Assert.Equal({"Archive Q1", "Archive Q2"}, Ui.Column(form, 4))
                 Assert.Equal("5", form.lblAttachment.Text)
+                ' Sent Mail's UIds 1 and 2 are those of 2024's rows too; each mail keeps its own row.
+                Ui.Scan(form, "Sent Mail")
+                Assert.Equal({"Archive Q1", "Archive Q2", "Re: Quarterly report", "Photos from the trip"}, Ui.Column(form, 4))
             End Sub)
     End Sub
 

@@ -23,7 +23,7 @@
 # INBOX              | carol | tester            | Mon, 20 Jan 2025 12:00:00 +0000 | Lunch tomorrow?       | (none)
 # INBOX              | alice | tester            | Wed, 05 Jun 2024 08:15:00 +0000 | Report draft          | report.pdf, notes.txt
 # Work               | bob   | tester            | Sat, 10 Feb 2024 10:00:00 +0000 | Budget 2024           | budget.pdf, budget-notes.txt
-# Work               | carol | tester            | Wed, 18 Sep 2024 14:20:00 +0000 | Team offsite          | agenda.pdf, map.jpg
+# Work               | carol | tester            | Wed, 18 Sep 2024 14:20:00 +0000 | Team offsite {Sep 18} | agenda.pdf, map.jpg
 # Work/Projects      | alice | tester            | Mon, 03 Feb 2025 11:11:00 +0000 | Project kickoff       | plan.pdf, timeline.txt, logo.jpg
 # Work/Projects      | bob   | tester            | Tue, 24 Dec 2024 09:00:00 +0000 | Spec review           | spec.pdf, spec-comments.txt
 # Work/Projects      | carol | tester            | Mon, 12 May 2025 15:30:00 +0000 | Mockups               | mockup1.jpg, mockup2.jpg
@@ -34,6 +34,7 @@
 # Totals: 13 mails, 26 attachments (INBOX 6, Work 4, Work/Projects 7, Work/Projects/2024 5, Sent Mail 4).
 # Same sender + same file name: alice/report.pdf (INBOX UIDs 1 and 4), carol/index.txt (Work/Projects/2024 UIDs 1 and 2).
 # Date order not ascending in INBOX and in Work/Projects. Two recipients: INBOX UID 2, Sent Mail UID 1.
+# A subject with braces: Work UID 2.
 set -euo pipefail
 T=${IMAPTEST_DIR:-/tmp/imaptest}
 CONF=$T/dovecot.conf
@@ -149,7 +150,7 @@ mail ""  "$B" "$U, $K"  "2024-11-02 16:45" "Holiday photos"    beach.jpg sunset.
 mail ""  "$K" "$U"      "2025-01-20 12:00" "Lunch tomorrow?"
 mail ""  "$A" "$U"      "2024-06-05 08:15" "Report draft"      report.pdf notes.txt
 mail .Work "$B" "$U"    "2024-02-10 10:00" "Budget 2024"       budget.pdf budget-notes.txt
-mail .Work "$K" "$U"    "2024-09-18 14:20" "Team offsite"      agenda.pdf map.jpg
+mail .Work "$K" "$U"    "2024-09-18 14:20" "Team offsite {Sep 18}" agenda.pdf map.jpg
 mail .Work.Projects "$A" "$U" "2025-02-03 11:11" "Project kickoff" plan.pdf timeline.txt logo.jpg
 mail .Work.Projects "$B" "$U" "2024-12-24 09:00" "Spec review"     spec.pdf spec-comments.txt
 mail .Work.Projects "$K" "$U" "2025-05-12 15:30" "Mockups"         mockup1.jpg mockup2.jpg
