@@ -100,14 +100,9 @@ Partial Public Class MailDownloadForm
 
                         Try
                             ' Path.GetFileName drops any directory part of the name the server
-                            ' sent. A name already saved there goes to a numbered folder of its
-                            ' own; the mail's other attachments stay in the export folder.
+                            ' sent.
                             Dim attachmentName As String = Path.GetFileName(singleAttachment.FileName)
-                            Dim saveFolder As String = _exportPath
-                            If IO.File.Exists(_exportPath + UiText.PathSeparator() + attachmentName) Then
-                                saveFolder = _exportPath + UiText.PathSeparator() + attachmentName + UiText.DuplicateFileSuffix() + _attachmentCounter.ToString
-                                Directory.CreateDirectory(saveFolder)
-                            End If
+                            Dim saveFolder As String = AttachmentFolder(attachmentName)
                             ' If the file would land outside the export folder, the IOException is
                             ' caught below and the attachment is recorded as failed rather than
                             ' written.
@@ -145,13 +140,8 @@ Partial Public Class MailDownloadForm
                             If Path.GetExtension(singleAttachment.FileName) = ext Then
                                 Try
 
-                                    ' As above, a name already saved there goes to a numbered folder of its own.
                                     Dim attachmentName As String = Path.GetFileName(singleAttachment.FileName)
-                                    Dim saveFolder As String = _exportPath
-                                    If IO.File.Exists(_exportPath + UiText.PathSeparator() + attachmentName) Then
-                                        saveFolder = _exportPath + UiText.PathSeparator() + attachmentName + UiText.DuplicateFileSuffix() + _attachmentCounter.ToString
-                                        Directory.CreateDirectory(saveFolder)
-                                    End If
+                                    Dim saveFolder As String = AttachmentFolder(attachmentName)
                                     If Not IsWithinFolder(saveFolder, Path.Combine(saveFolder, attachmentName)) Then
                                         Throw New IOException()
                                     End If
@@ -273,11 +263,7 @@ Partial Public Class MailDownloadForm
 
                         Try
                             Dim attachmentName As String = Path.GetFileName(singleAttachment.FileName)
-                            Dim saveFolder As String = _exportPath
-                            If IO.File.Exists(_exportPath + UiText.PathSeparator() + attachmentName) Then
-                                saveFolder = _exportPath + UiText.PathSeparator() + attachmentName + UiText.DuplicateFileSuffix() + _attachmentCounter.ToString
-                                Directory.CreateDirectory(saveFolder)
-                            End If
+                            Dim saveFolder As String = AttachmentFolder(attachmentName)
                             If Not IsWithinFolder(saveFolder, Path.Combine(saveFolder, attachmentName)) Then
                                 Throw New IOException()
                             End If
@@ -304,13 +290,8 @@ Partial Public Class MailDownloadForm
                             If Path.GetExtension(singleAttachment.FileName) = ext Then
                                 Try
 
-                                    ' As above, a name already saved there goes to a numbered folder of its own.
                                     Dim attachmentName As String = Path.GetFileName(singleAttachment.FileName)
-                                    Dim saveFolder As String = _exportPath
-                                    If IO.File.Exists(_exportPath + UiText.PathSeparator() + attachmentName) Then
-                                        saveFolder = _exportPath + UiText.PathSeparator() + attachmentName + UiText.DuplicateFileSuffix() + _attachmentCounter.ToString
-                                        Directory.CreateDirectory(saveFolder)
-                                    End If
+                                    Dim saveFolder As String = AttachmentFolder(attachmentName)
                                     If Not IsWithinFolder(saveFolder, Path.Combine(saveFolder, attachmentName)) Then
                                         Throw New IOException()
                                     End If
@@ -466,6 +447,20 @@ Partial Public Class MailDownloadForm
         Dim root As String = Path.GetFullPath(baseFolder + UiText.PathSeparator()).TrimEnd(Path.DirectorySeparatorChar, Path.AltDirectorySeparatorChar) + Path.DirectorySeparatorChar
         Dim target As String = Path.GetFullPath(candidate)
         Return target.StartsWith(root, StringComparison.OrdinalIgnoreCase)
+    End Function
+
+    ''' <summary>
+    ''' The folder an attachment is saved in: the export folder, or, when a file of that name is
+    ''' already there, a numbered folder of its own made inside it. Neither file is replaced, and
+    ''' the mail's other attachments stay in the export folder. _attachmentCounter gives the number.
+    ''' </summary>
+    Private Function AttachmentFolder(attachmentName As String) As String
+        Dim saveFolder As String = _exportPath
+        If IO.File.Exists(_exportPath + UiText.PathSeparator() + attachmentName) Then
+            saveFolder = _exportPath + UiText.PathSeparator() + attachmentName + UiText.DuplicateFileSuffix() + _attachmentCounter.ToString
+            Directory.CreateDirectory(saveFolder)
+        End If
+        Return saveFolder
     End Function
 
     Private Sub NoOpHandler()

@@ -222,14 +222,21 @@ Partial Public Class MailDownloadForm
         If obj_listview.InvokeRequired Then
             obj_listview.Invoke(New AddMessageRowHandler(AddressOf AddMessageRow), New Object() {obj_listview, result, result2, result3, result4, result5, result6, result7})
         Else
-            ' The row is keyed by folder and UId, as _messageCache is; BuildDownloadPath looks the
-            ' row up by that key.
-            Dim row As ListViewItem = obj_listview.Items.Add(result7 & UiText.Slash() & result6, (obj_listview.Items.Count + 1).ToString, 0)
+            ' The row is keyed as _messageCache is; BuildDownloadPath looks the row up by that key.
+            Dim row As ListViewItem = obj_listview.Items.Add(MessageKey(result7, result6), (obj_listview.Items.Count + 1).ToString, 0)
             row.SubItems.AddRange(New String() {result, result2, result3, result4, result5, result6, result7})
             row.Checked = True
             GetStatusLabel().Text = (Convert.ToInt32(GetStatusLabel().Text) + Convert.ToInt32(result)).ToString
         End If
     End Sub
+
+    ''' <summary>
+    ''' A listed mail's key in _messageCache and the list: its folder and UId, since UIds repeat
+    ''' across folders.
+    ''' </summary>
+    Private Function MessageKey(folderName As String, uid As String) As String
+        Return folderName & UiText.Slash() & uid
+    End Function
 
     Public Sub UpdateProgressText()
         _progressForm.TitleLabel.Text = _serverHost

@@ -257,8 +257,8 @@ Partial Public Class MailDownloadForm
     End Sub
 
     ''' <summary>
-    ''' Records only messages that have at least one attachment, keyed by folder and UId, since
-    ''' UIds repeat across folders. Dictionary.Add throws on a message already in _messageCache.
+    ''' Records only messages that have at least one attachment, keyed by MessageKey.
+    ''' Dictionary.Add throws on a message already in _messageCache.
     ''' The caller's handler swallows that, so a scan again adds no second row for the message.
     ''' </summary>
     Public Sub SaveMessage(ByVal messagexIndex As Message, ByVal folderName As String)
@@ -266,7 +266,7 @@ Partial Public Class MailDownloadForm
         Dim i As Integer = messagexIndex.Attachments.Count()
         _attachmentCount = 0
         If i > 0 Then
-            _messageCache.Add(folderName & UiText.Slash() & messagexIndex.UId.ToString, messagexIndex)
+            _messageCache.Add(MessageKey(folderName, messagexIndex.UId.ToString), messagexIndex)
             ' The label must hold an integer, or Convert.ToInt32 throws and the row is skipped. The
             ' scan runs on a worker thread, so the label is set on the list's thread.
             GetMessagesList().Invoke(New MethodInvoker(Sub() GetMessageCountLabel().Text = (Convert.ToInt32(GetMessageCountLabel().Text) + 1).ToString))
@@ -477,7 +477,7 @@ Partial Public Class MailDownloadForm
         Dim listViewItem As System.Windows.Forms.ListViewItem
         For Each listViewItem In GetMessagesListView().CheckedItems
 
-            _checkedFolderNames.Add(listViewItem.SubItems(7).Text & UiText.Slash() & listViewItem.SubItems(6).Text)
+            _checkedFolderNames.Add(MessageKey(listViewItem.SubItems(7).Text, listViewItem.SubItems(6).Text))
         Next
     End Sub
 
