@@ -12,7 +12,7 @@ Partial Public Class MailDownloadForm
 
     Private Sub RunDownloadThread()
         'download on demand specific folder
-        _currentFolder2 = UiText.EmptyText()
+        _currentMessageKey = UiText.EmptyText()
         ' _lastSelectedItem is one-based, so subtracting 1 gives the zero-based index into
         ' _messageCache. The key and the value are taken at the same index, which relies on Keys
         ' and Values enumerating in the same order. The index must be within the cache, because
@@ -20,15 +20,15 @@ Partial Public Class MailDownloadForm
         Dim selectedIndex As Object = _lastSelectedItem - 1
         Dim senderAddress As String = _messageCache.Values.ElementAtOrDefault(CInt(selectedIndex)).From.Address.ToString()
 
-        For Each folder As String In _checkedFolderNames
-            ' Cancel is only checked here, before each folder, so it does not interrupt an
+        For Each checkedKey As String In _checkedMessageKeys
+            ' Cancel is only checked here, before each checked mail, so it does not interrupt an
             ' attachment loop that is already running.
             If _cancelRequested = True Then
                 Exit For
             End If
-            ' Only the checked folder whose name equals the cache key at this index is processed.
-            ' The Exit For at the end of this block stops after that single folder.
-            If _messageCache.Keys.ElementAtOrDefault(CInt(selectedIndex)) = folder Then
+            ' Only the checked mail whose key equals the cache key at this index is processed.
+            ' The Exit For at the end of this block stops after that single mail.
+            If _messageCache.Keys.ElementAtOrDefault(CInt(selectedIndex)) = checkedKey Then
 
                 'beauty in vb.net is all about the function delegation
                 If _progressForm.InvokeRequired = True Then
@@ -39,14 +39,14 @@ Partial Public Class MailDownloadForm
                     UpdateProgressValue()
                 End If
 
-                _currentFolder2 = folder
+                _currentMessageKey = checkedKey
 
                 ' Invoke blocks until BuildDownloadPath has run on the list's thread. Anything it
-                ' sets is therefore in place before _hasErrors, _isDownloading2 and _basePath are
-                ' read below.
+                ' sets is therefore in place before _folderPerSenderAndDate, _folderPerSender and
+                ' _basePath are read below.
                 GetMessagesList().Invoke(New MethodInvoker(AddressOf BuildDownloadPath))
 
-                If _hasErrors = True Then
+                If _folderPerSenderAndDate = True Then
                     Dim folderAndSubject As String
                     ' This is the per-date folder name: sender address, separator, then the short
                     ' date. The date format follows the current culture. Date must have a value.
@@ -63,11 +63,11 @@ Partial Public Class MailDownloadForm
                         ' When the folder already exists, a numbered sibling is made instead. The
                         ' counter is bumped after use, so the next clash gets the next number:
                         ' "name" then "name" + suffix + "0", then suffix + "1".
-                        _exportPath = _exportPath + UiText.DuplicateFolderSuffix() + _attachmentCount2.ToString
+                        _exportPath = _exportPath + UiText.DuplicateFolderSuffix() + _duplicateFolderCount.ToString
                         Directory.CreateDirectory(_exportPath)
-                        _attachmentCount2 += 1
+                        _duplicateFolderCount += 1
                     End If
-                ElseIf _isDownloading2 = True Then
+                ElseIf _folderPerSender = True Then
                     Dim FetchedStr As String
                     FetchedStr = _messageCache.Values.ElementAtOrDefault(CInt(selectedIndex)).From.Address.ToString
                     ' The sender address becomes a folder name. Any value that would resolve
@@ -204,12 +204,12 @@ Partial Public Class MailDownloadForm
     ''' sender column comes from fValue.
     ''' </summary>
     Private Sub DownloadMessageAttachments(fndex As Integer, fValue As String)
-        _currentFolder2 = UiText.EmptyText()
-        For Each folder As String In _checkedFolderNames
+        _currentMessageKey = UiText.EmptyText()
+        For Each checkedKey As String In _checkedMessageKeys
             If _cancelRequested = True Then
                 Exit For
             End If
-            If _messageCache.Keys.ElementAtOrDefault(fndex) = folder Then
+            If _messageCache.Keys.ElementAtOrDefault(fndex) = checkedKey Then
 
                 'beauty in vb.net is all about the function delegation
                 If _progressForm.InvokeRequired = True Then
@@ -220,11 +220,11 @@ Partial Public Class MailDownloadForm
                     UpdateProgressValue()
                 End If
 
-                _currentFolder2 = folder
+                _currentMessageKey = checkedKey
 
                 GetMessagesList().Invoke(New MethodInvoker(AddressOf BuildDownloadPath))
 
-                If _hasErrors = True Then
+                If _folderPerSenderAndDate = True Then
                     Dim folderAndSubject As String
                     folderAndSubject = _messageCache.Values.ElementAtOrDefault(fndex).From.Address.ToString() + UiText.DateSeparator() + _messageCache.Values.ElementAtOrDefault(fndex).Date.Value.ToShortDateString()
                     folderAndSubject = folderAndSubject.Replace(UiText.InvalidPathText(), UiText.PathReplacementText())
@@ -236,11 +236,11 @@ Partial Public Class MailDownloadForm
                     If Directory.Exists(_exportPath) = False Then
                         Directory.CreateDirectory(_exportPath)
                     Else
-                        _exportPath = _exportPath + UiText.DuplicateFolderSuffix() + _attachmentCount2.ToString
+                        _exportPath = _exportPath + UiText.DuplicateFolderSuffix() + _duplicateFolderCount.ToString
                         Directory.CreateDirectory(_exportPath)
-                        _attachmentCount2 += 1
+                        _duplicateFolderCount += 1
                     End If
-                ElseIf _isDownloading2 = True Then
+                ElseIf _folderPerSender = True Then
                     Dim FetchedStr As String
                     FetchedStr = _messageCache.Values.ElementAtOrDefault(fndex).From.Address.ToString
                     If Not IsWithinFolder(_basePath, _basePath + UiText.PathSeparator() + FetchedStr) Then
@@ -358,7 +358,7 @@ Partial Public Class MailDownloadForm
 
         ' The export to file only runs for registered copies; unregistered copies get a notice
         ' instead.
-        If _groupByDateChecked = True Then
+        If _exportSendersChecked = True Then
             If AppSettings.IsRegistered = False Then
 
                 MsgBox(UiText.TrialNotice())
@@ -371,11 +371,11 @@ Partial Public Class MailDownloadForm
 
         If _downloadAllChecked = True Or _downloadByTypeChecked = True Then
 
-            _checkedFolderNames.Clear()
+            _checkedMessageKeys.Clear()
 
-            CollectCheckedFolders()
+            CollectCheckedMessageKeys()
 
-            If _checkedFolderNames.Count > 0 Then
+            If _checkedMessageKeys.Count > 0 Then
 
                 ' Once an unregistered copy has already reached 20 attachments, nothing more is
                 ' started.
@@ -470,9 +470,9 @@ Partial Public Class MailDownloadForm
 
         _downloadAllChecked = GetFirstCheckBox().Checked
         _downloadByTypeChecked = GetExtraCheckBox().Checked
-        _groupByDateChecked = GetSecondCheckBox().Checked
-        _isDownloading2 = chkEmailWise.Checked
-        _hasErrors = Not chkEmailWise.Checked
+        _exportSendersChecked = GetSecondCheckBox().Checked
+        _folderPerSender = chkEmailWise.Checked
+        _folderPerSenderAndDate = Not chkEmailWise.Checked
 
         If _isDownloading = True Then
 
@@ -485,7 +485,7 @@ Partial Public Class MailDownloadForm
             _cancelRequested = False
 
             ' At least one of the three options must be checked before anything starts.
-            If _downloadAllChecked = False And _downloadByTypeChecked = False And _groupByDateChecked = False Then
+            If _downloadAllChecked = False And _downloadByTypeChecked = False And _exportSendersChecked = False Then
                 MessageBox.Show(UiText.NoOptionSelected())
             Else
                 StartDownload()

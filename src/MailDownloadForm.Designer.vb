@@ -34,18 +34,18 @@ Partial Class MailDownloadForm
     Private _downloadAttempts As Integer
     Private _remainingQuota As Integer
     Private _failedCount As Integer
-    Private _checkedFolderNames As List(Of String)
+    Private _checkedMessageKeys As List(Of String)
     Private _currentTotal As Object
     Private _exportPath As String
-    Private _attachmentCount2 As Integer
-    Private _currentFolder2 As String
+    Private _duplicateFolderCount As Integer
+    Private _currentMessageKey As String
     Private _downloadAllChecked As Object
     Private _downloadByTypeChecked As Object
-    Private _groupByDateChecked As Object
+    Private _exportSendersChecked As Object
     Private _isFirstRun As Boolean
     Private _excludedFilters As List(Of String)
-    Private _isDownloading2 As Boolean
-    Private _hasErrors As Boolean
+    Private _folderPerSender As Boolean
+    Private _folderPerSenderAndDate As Boolean
     Private _isEmailOnly As Boolean
     Private _basePath As String
     Private _attachments As List(Of ImapX.Attachment)

@@ -108,7 +108,7 @@ Partial Public Class MailDownloadForm
         _folderNames = New List(Of String)
         _messageRows = New List(Of String())
         _messageCache = New Dictionary(Of String, ImapX.Message)
-        _checkedFolderNames = New List(Of String)
+        _checkedMessageKeys = New List(Of String)
         _excludedFilters = New List(Of String)
         _folderBrowser = New FolderBrowserDialog()
         _folderBrowser.SelectedPath = GetNameTextBox().Text

@@ -303,7 +303,7 @@ Partial Public Class MailDownloadForm
             End If
 
 
-            ' CollectCheckedFolders and BuildDownloadPath read sub-items 6 and 7 by fixed index.
+            ' CollectCheckedMessageKeys and BuildDownloadPath read sub-items 6 and 7 by fixed index.
             ' Changing the argument order here changes what they read. A message with no Date
             ' throws on .Value and is skipped.
             AddMessageRow(GetMessagesListView(), i.ToString, strSender, strReceiver, messagexIndex.Subject, CStr(messagexIndex.[Date].Value), messagexIndex.UId.ToString, folderName)
@@ -473,11 +473,11 @@ Partial Public Class MailDownloadForm
         End If
     End Sub
 
-    Private Sub CollectCheckedFolders()
+    Private Sub CollectCheckedMessageKeys()
         Dim listViewItem As System.Windows.Forms.ListViewItem
         For Each listViewItem In GetMessagesListView().CheckedItems
 
-            _checkedFolderNames.Add(MessageKey(listViewItem.SubItems(7).Text, listViewItem.SubItems(6).Text))
+            _checkedMessageKeys.Add(MessageKey(listViewItem.SubItems(7).Text, listViewItem.SubItems(6).Text))
         Next
     End Sub
 
@@ -620,13 +620,13 @@ Partial Public Class MailDownloadForm
     End Sub
     ''' <summary>
     ''' Builds the target path as the chosen folder plus the row's sub-item 7.
-    ''' Items(_currentFolder2) looks the row up by key. A missing key gives Nothing, and the
+    ''' Items(_currentMessageKey) looks the row up by key. A missing key gives Nothing, and the
     ''' resulting exception is swallowed with _basePath left half built.
     ''' </summary>
     Private Sub BuildDownloadPath()
         Try
             _basePath = _folderBrowser.SelectedPath
-            _basePath += UiText.Slash() & GetMessagesListView().Items(_currentFolder2).SubItems(7).Text
+            _basePath += UiText.Slash() & GetMessagesListView().Items(_currentMessageKey).SubItems(7).Text
 
             If Directory.Exists(_basePath) = False Then
                 Directory.CreateDirectory(_basePath)
