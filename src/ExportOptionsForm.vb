@@ -3,13 +3,13 @@
 ''' </summary>
 Public Class ExportOptionsForm
     Private Sub OkButton_Click(sender As Object, e As EventArgs) Handles OkButton.Click
-        MailDownloadForm.ConnectionActive = FullRowsRadioButton.Checked
-        MailDownloadForm.SessionOpen = False
+        MailDownloadForm.ExportFullRows = FullRowsRadioButton.Checked
+        MailDownloadForm.ExportCancelled = False
         Me.Close()
     End Sub
 
     Private Sub CancelExportButton_Click(sender As Object, e As EventArgs) Handles CancelExportButton.Click
-        MailDownloadForm.SessionOpen = True
+        MailDownloadForm.ExportCancelled = True
         Me.Close()
     End Sub
 End Class

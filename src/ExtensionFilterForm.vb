@@ -39,18 +39,18 @@ Public Class ExtensionFilterForm
         DownloadExtensionList.Items.Clear()
         ' This empties the main form's list at once, so the removal holds even if the dialog is
         ' then cancelled.
-        MailDownloadForm.SelectedFolders.Clear()
+        MailDownloadForm.SelectedExtensions.Clear()
     End Sub
 
 
     Private Sub btnAttachFilterApply_Click(sender As Object, e As EventArgs) Handles ApplyFilterButton.Click
-        ' SelectedFolders is filled afresh, so it holds just the listed extensions, once each.
-        MailDownloadForm.SelectedFolders.Clear()
+        ' SelectedExtensions is filled afresh, so it holds just the listed extensions, once each.
+        MailDownloadForm.SelectedExtensions.Clear()
         For Each set1 As ListViewItem In DownloadExtensionList.Items
-            MailDownloadForm.SelectedFolders.Add(set1.Text)
+            MailDownloadForm.SelectedExtensions.Add(set1.Text)
         Next
 
-        MailDownloadForm.ReloadRequested = True
+        MailDownloadForm.ExtensionsApplied = True
 
         Me.Close()
 

@@ -94,9 +94,9 @@ Partial Public Class MailDownloadForm
                         _currentTotal += 1
                     End If
 
-                    ' When ReloadRequested is False, every attachment is saved. When it is True,
-                    ' only attachments whose extension appears in SelectedFolders are saved.
-                    If ReloadRequested = False Then
+                    ' When ExtensionsApplied is False, every attachment is saved. When it is True,
+                    ' only attachments whose extension appears in SelectedExtensions are saved.
+                    If ExtensionsApplied = False Then
 
                         Try
                             ' Path.GetFileName drops any directory part of the name the server
@@ -133,7 +133,7 @@ Partial Public Class MailDownloadForm
 
                     Else
 
-                        For Each ext As String In SelectedFolders
+                        For Each ext As String In SelectedExtensions
                             ' Path.GetExtension includes the leading dot, and the comparison is
                             ' case-sensitive. Entries must match that form exactly, for example
                             ' ".pdf".
@@ -259,7 +259,7 @@ Partial Public Class MailDownloadForm
                         _currentTotal += 1
                     End If
 
-                    If ReloadRequested = False Then
+                    If ExtensionsApplied = False Then
 
                         Try
                             Dim attachmentName As String = Path.GetFileName(singleAttachment.FileName)
@@ -286,7 +286,7 @@ Partial Public Class MailDownloadForm
 
                     Else
 
-                        For Each ext As String In SelectedFolders
+                        For Each ext As String In SelectedExtensions
                             If Path.GetExtension(singleAttachment.FileName) = ext Then
                                 Try
 
@@ -388,7 +388,7 @@ Partial Public Class MailDownloadForm
                     End If
                 End If
 
-                CollectFolderNames()
+                CollectSelectedExtensions()
 
                 Dim USRTHREAD As Object = Nothing
 
@@ -480,8 +480,8 @@ Partial Public Class MailDownloadForm
 
         Else
 
-            ConnectionActive = False
-            SessionOpen = False
+            ExportFullRows = False
+            ExportCancelled = False
             _cancelRequested = False
 
             ' At least one of the three options must be checked before anything starts.
@@ -505,9 +505,9 @@ Partial Public Class MailDownloadForm
         If AppSettings.IsRegistered Then
             saveDialog = New SaveFileDialog()
             MainWindow.GetExportOptionsForm().ShowDialog()
-            ' SessionOpen is read after the options dialog closes; True cancels the export.
-            ' ConnectionActive, read below, chooses between full rows and distinct senders.
-            If SessionOpen Then Return
+            ' ExportCancelled is read after the options dialog closes; True cancels the export.
+            ' ExportFullRows, read below, chooses between full rows and distinct senders.
+            If ExportCancelled Then Return
             filePath = UiText.EmptyText()
             If GetMessagesList().Items.Count > 0 Then
                 saveDialog.Filter = UiText.ExportFileFilter()
@@ -525,7 +525,7 @@ Partial Public Class MailDownloadForm
                             ' Full rows take columns 2, 3 and 4. The other mode keeps only distinct
                             ' values of column 2, in first-seen order and compared with case. The
                             ' cells are written as they are, so braces in a subject stay text.
-                            If ConnectionActive Then
+                            If ExportFullRows Then
                                 writer.WriteLine(UiText.ExportHeaderFormat(), UiText.ExportHeaderColumnA(), UiText.ExportHeaderColumnB())
                                 For Each item As ListViewItem In GetMessagesList().Items
                                     writer.WriteLine(item.SubItems(2).Text + UiText.TextColumnSeparator() + item.SubItems(3).Text + UiText.TextColumnSeparator() + item.SubItems(4).Text)
@@ -545,7 +545,7 @@ Partial Public Class MailDownloadForm
                         filePath = saveDialog.FileName
                         writer = My.Computer.FileSystem.OpenTextFileWriter(filePath, True)
                         builder = New StringBuilder()
-                        If ConnectionActive Then
+                        If ExportFullRows Then
                             builder.Append(UiText.CsvHeader())
                             builder.AppendLine()
                             For Each item As ListViewItem In GetMessagesList().Items

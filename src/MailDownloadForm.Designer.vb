@@ -4,8 +4,8 @@ Partial Class MailDownloadForm
 
     Private _autoConnect As Object
     Private _currentFolder As Object
-    Private _defaultFolder As String
-    Private _selectedExtensions As String()
+    Private _keywordSeparator As String
+    Private _keywords As String()
     Private _savePath As String
     Private _isFinished As Boolean
     Private _folderNames As List(Of String)
@@ -221,7 +221,7 @@ Partial Class MailDownloadForm
     ' LoadSettings reads these before InitializeView runs, so they are set once for the class.
     Shared Sub New()
         AppDataDirectory = System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), Application.ProductName)
-        DefaultFolderList = {UiText.AccountSeparator()}
+        AccountSeparators = {UiText.AccountSeparator()}
         CredentialSeparator = {UiText.CredentialSeparatorText()}
     End Sub
 

@@ -104,7 +104,7 @@ Partial Public Class MailDownloadForm
 
     Private Sub InitializeView()
         _searchQuery = UiText.DefaultSearchQuery()
-        _defaultFolder = UiText.Comma()
+        _keywordSeparator = UiText.Comma()
         _folderNames = New List(Of String)
         _messageRows = New List(Of String())
         _messageCache = New Dictionary(Of String, ImapX.Message)
@@ -112,7 +112,7 @@ Partial Public Class MailDownloadForm
         _excludedFilters = New List(Of String)
         _folderBrowser = New FolderBrowserDialog()
         _folderBrowser.SelectedPath = GetNameTextBox().Text
-        SelectedFolders = New List(Of String)
+        SelectedExtensions = New List(Of String)
         SharedMessageRows = New List(Of String())
 
         AddHandler btnStart.Click, AddressOf OnScanClick
@@ -282,7 +282,7 @@ Partial Public Class MailDownloadForm
             SetStatusItemText(StatusStrip1, 0, UiText.LoginSucceeded())
             If chkSaveLogin.Checked Then
                 Dim accountsPath As String = AppDataDirectory & UiText.AccountsFile()
-                Dim savedAccounts() As String = If(System.IO.File.Exists(accountsPath), System.IO.File.ReadAllText(accountsPath).Split(DefaultFolderList, StringSplitOptions.RemoveEmptyEntries), New String() {})
+                Dim savedAccounts() As String = If(System.IO.File.Exists(accountsPath), System.IO.File.ReadAllText(accountsPath).Split(AccountSeparators, StringSplitOptions.RemoveEmptyEntries), New String() {})
                 ' A user name already in the file is not written again, so each user has one
                 ' position there, the one LoadSelectedAccount reads by the combo's index.
                 If Not savedAccounts.Any(Function(account) account.Split(CredentialSeparator, StringSplitOptions.None)(0) = GetUserComboBox().Text) Then

@@ -7,14 +7,14 @@ Partial Public Class MailDownloadForm
     Inherits System.Windows.Forms.Form
 
     Public Shared AppDataDirectory As String
-    Public Shared DefaultFolderList As String()
+    Public Shared AccountSeparators As String()
     Public Shared CredentialSeparator As String()
-    Public Shared SelectedFolders As List(Of String)
-    Public Shared ReloadRequested As Boolean
+    Public Shared SelectedExtensions As List(Of String)
+    Public Shared ExtensionsApplied As Boolean
     Public Shared SharedMessageRows As List(Of String())
     Public Shared SuppressPrompts As Boolean
-    Public Shared ConnectionActive As Boolean
-    Public Shared SessionOpen As Boolean
+    Public Shared ExportFullRows As Boolean
+    Public Shared ExportCancelled As Boolean
 
     ''' <summary>
     ''' Runs one export pass. It connects and logs in only if needed, then searches every checked
@@ -75,10 +75,9 @@ Partial Public Class MailDownloadForm
             _imapClient.Behavior.MessageFetchMode = MessageFetchMode.Headers Or MessageFetchMode.BodyStructure Or MessageFetchMode.Attachments
             _imapClient.Behavior.ExamineFolders = False
             boxCount = 1
-            ' The keywords are split only when more than 3 characters are typed. _defaultFolder is
-            ' used as the regex pattern. With shorter input, _selectedExtensions keeps its earlier
-            ' value.
-            If GetKeywordsTextBox().Text.Length > 3 Then _selectedExtensions = Regex.Split(GetKeywordsTextBox().Text, _defaultFolder)
+            ' The keywords are split only when more than 3 characters are typed. _keywordSeparator
+            ' is used as the regex pattern. With shorter input, _keywords keeps its earlier value.
+            If GetKeywordsTextBox().Text.Length > 3 Then _keywords = Regex.Split(GetKeywordsTextBox().Text, _keywordSeparator)
 
             folderName = UiText.Blank()
 
@@ -310,8 +309,8 @@ Partial Public Class MailDownloadForm
 
             If _isDownloading Then
                 _remainingQuota = CInt(_lastSelectedItem - 1)
-                ConnectionActive = False
-                SessionOpen = False
+                ExportFullRows = False
+                ExportCancelled = False
                 _cancelRequested = False
                 If Not GetMainCheckBox().Checked And Not GetExtraCheckBox().Checked And Not GetSecondCheckBox().Checked Then
                     MessageBox.Show(UiText.SetupOptions())
@@ -359,7 +358,7 @@ Partial Public Class MailDownloadForm
     End Sub
 
     ''' <summary>
-    ''' The file is split into accounts by DefaultFolderList, and each account into user and
+    ''' The file is split into accounts by AccountSeparators, and each account into user and
     ''' password by CredentialSeparator. The last account fills the boxes. A user name already
     ''' listed is added to the combo only once.
     ''' </summary>
@@ -367,7 +366,7 @@ Partial Public Class MailDownloadForm
         Try
             If File.Exists(AppDataDirectory & UiText.AccountsFile()) Then
                 Dim JSONData As String = File.ReadAllText(AppDataDirectory & UiText.AccountsFile())
-                Dim AllData() As String = JSONData.Split(DefaultFolderList, StringSplitOptions.RemoveEmptyEntries)
+                Dim AllData() As String = JSONData.Split(AccountSeparators, StringSplitOptions.RemoveEmptyEntries)
                 ' An entry without a password part makes rawdata(1) throw. The handler below
                 ' swallows it, leaving the boxes and list partly filled.
                 Dim rawdata() As String = AllData(AllData.Length - 1).Split(CredentialSeparator, StringSplitOptions.RemoveEmptyEntries)
@@ -481,16 +480,16 @@ Partial Public Class MailDownloadForm
         Next
     End Sub
 
-    Private Sub CollectFolderNames()
-        ' When ReloadRequested is set, items are appended without a Clear. Repeated calls
-        ' therefore add duplicates to SelectedFolders.
-        If ReloadRequested Then
+    Private Sub CollectSelectedExtensions()
+        ' When ExtensionsApplied is set, items are appended without a Clear. Repeated calls
+        ' therefore add duplicates to SelectedExtensions.
+        If ExtensionsApplied Then
             Dim lvItem As System.Windows.Forms.ListViewItem
             For Each lvItem In GetSecondListView().Items
-                SelectedFolders.Add(lvItem.Text)
+                SelectedExtensions.Add(lvItem.Text)
             Next
         Else
-            SelectedFolders.Clear()
+            SelectedExtensions.Clear()
         End If
 
     End Sub

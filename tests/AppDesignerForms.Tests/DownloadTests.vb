@@ -39,14 +39,14 @@ Public Class DownloadTests
                                   End Sub)
                 Assert.Contains(".pdf", offered)
                 Assert.Contains(".jpg", offered)
-                Assert.Equal({".pdf", ".txt"}, MailDownloadForm.SelectedFolders)
-                Assert.True(MailDownloadForm.ReloadRequested)
+                Assert.Equal({".pdf", ".txt"}, MailDownloadForm.SelectedExtensions)
+                Assert.True(MailDownloadForm.ExtensionsApplied)
                 Assert.Same(MainWindow.GetOptionsForm().DownloadExtensionList, form.GetSecondListView())
                 ChooseTypes(form, Sub(dialog)
                                       dialog.AddAllButton.PerformClick()
                                       dialog.CancelFilterButton.PerformClick()
                                   End Sub)
-                Assert.Equal({".pdf", ".txt"}, MailDownloadForm.SelectedFolders)
+                Assert.Equal({".pdf", ".txt"}, MailDownloadForm.SelectedExtensions)
                 ' A second Apply holds just what the list shows then, each once.
                 Dim listed As String() = Nothing
                 ChooseTypes(form, Sub(dialog)
@@ -56,7 +56,7 @@ Public Class DownloadTests
                                       listed = dialog.DownloadExtensionList.Items.Cast(Of ListViewItem).Select(Function(item) item.Text).ToArray()
                                   End Sub)
                 Assert.Contains(".txt", listed)
-                Assert.Equal(listed, MailDownloadForm.SelectedFolders)
+                Assert.Equal(listed, MailDownloadForm.SelectedExtensions)
             End Sub)
     End Sub
 

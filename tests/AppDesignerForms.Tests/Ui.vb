@@ -55,7 +55,7 @@ Public Module Ui
                     MainWindow.GetFilterForm().Dispose()
                     MainWindow.GetExportOptionsForm().Dispose()
                     AppSettings.IsRegistered = False
-                    MailDownloadForm.ReloadRequested = False
+                    MailDownloadForm.ExtensionsApplied = False
                 End Try
             End Sub))
         If failure IsNot Nothing Then ExceptionDispatchInfo.Capture(failure).Throw()
