@@ -349,11 +349,11 @@ Partial Public Class MailDownloadForm
     'method to initialize the email extraction
     Private Sub StartDownload()
 
-        GetTreePanel().Visible = False
+        GetSaveOptionPanel().Visible = False
 
-        ' The status label must hold an integer, or Convert.ToInt32 throws. OnClearListClick
-        ' resets it to "0".
-        _maxMessages = Convert.ToInt32(GetStatusLabel().Text)
+        ' The attachment count label must hold an integer, or Convert.ToInt32 throws.
+        ' OnClearListClick resets it to "0".
+        _maxMessages = Convert.ToInt32(GetAttachmentCountLabel().Text)
         _attachmentCounter = 0
 
         ' The export to file only runs for registered copies; unregistered copies get a notice
@@ -468,9 +468,9 @@ Partial Public Class MailDownloadForm
 
     Private Sub OnStartButtonClick(sender As Object, e As EventArgs)
 
-        _downloadAllChecked = GetFirstCheckBox().Checked
-        _downloadByTypeChecked = GetExtraCheckBox().Checked
-        _exportSendersChecked = GetSecondCheckBox().Checked
+        _downloadAllChecked = GetDownloadAllCheckBox().Checked
+        _downloadByTypeChecked = GetDownloadByTypeCheckBox().Checked
+        _exportSendersChecked = GetExportSendersCheckBox().Checked
         _folderPerSender = chkEmailWise.Checked
         _folderPerSenderAndDate = Not chkEmailWise.Checked
 
@@ -616,15 +616,13 @@ Partial Public Class MailDownloadForm
             Dim answer As MsgBoxResult = MsgBox(UiText.ConfirmClearList(), MsgBoxStyle.YesNo)
             If answer = MsgBoxResult.Yes Then
                 GetMessagesList().Items.Clear()
-                ' The labels go back to "0" because StartDownload parses the status label as a
-                ' number.
+                ' The labels go back to "0" because StartDownload parses the attachment count as
+                ' a number.
                 _folderNames.Clear()
                 _messageRows.Clear()
                 _messageCache.Clear()
-                GetMessageCountLabel().Text = CStr(0)
-                GetFolderCountLabel().Text = CStr(0)
-                GetStatusLabel().Text = CStr(0)
-                GetAttachmentCountLabel().Text = CStr(0)
+                GetMailCountLabel().Text = "0"
+                GetAttachmentCountLabel().Text = "0"
             End If
         End If
     End Sub
@@ -640,7 +638,7 @@ Partial Public Class MailDownloadForm
     ''' Only three levels are visited. Nodes deeper than that keep their state.
     ''' </summary>
     Public Sub SetAllTreeNodesChecked(isChecked As Boolean)
-        For Each rootNode As TreeNode In GetFolderTree().Nodes
+        For Each rootNode As TreeNode In GetFolderTreeView().Nodes
             rootNode.Checked = isChecked
             If rootNode.Nodes.Count > 0 Then
                 For Each childNode As TreeNode In rootNode.Nodes

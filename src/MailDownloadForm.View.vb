@@ -16,14 +16,6 @@ Partial Public Class MailDownloadForm
         Return TreeView1
     End Function
 
-    Public Function GetFolderTree() As TreeView
-        Return TreeView1
-    End Function
-
-    Public Function GetMessagesListView() As ListView
-        Return lstMails
-    End Function
-
     Public Function GetMessagesList() As ListView
         Return lstMails
     End Function
@@ -36,56 +28,44 @@ Partial Public Class MailDownloadForm
         Return DateTimeTo
     End Function
 
-    Public Function GetSecondOptionCheckBox() As CheckBox
+    Public Function GetFromDateCheckBox() As CheckBox
         Return checkFrom
     End Function
 
-    Public Function GetOptionCheckBox() As CheckBox
+    Public Function GetToDateCheckBox() As CheckBox
         Return checkTo
     End Function
 
-    Public Function GetFirstCheckBox() As CheckBox
+    Public Function GetDownloadAllCheckBox() As CheckBox
         Return chkAttach
     End Function
 
-    Public Function GetMainCheckBox() As CheckBox
-        Return chkAttach
-    End Function
-
-    Public Function GetExtraCheckBox() As CheckBox
+    Public Function GetDownloadByTypeCheckBox() As CheckBox
         Return chkApplyFilter
     End Function
 
-    Public Function GetSecondCheckBox() As CheckBox
+    Public Function GetExportSendersCheckBox() As CheckBox
         Return chkEmail
     End Function
 
-    Public Function GetNameTextBox() As TextBox
+    Public Function GetPathTextBox() As TextBox
         Return txtPath
     End Function
 
-    Public Function GetThirdListView() As ListView
+    Public Function GetQueryListView() As ListView
         Return lstQuery
     End Function
 
-    Public Function GetSecondListView() As ListView
+    Public Function GetDownloadExtensionList() As ListView
         Return MainWindow.GetOptionsForm().DownloadExtensionList
     End Function
 
-    Public Function GetTreePanel() As Panel
+    Public Function GetSaveOptionPanel() As Panel
         Return pnlSaveOption
     End Function
 
-    Public Function GetMessageCountLabel() As ToolStripStatusLabel
+    Public Function GetMailCountLabel() As ToolStripStatusLabel
         Return lblAttachEmail
-    End Function
-
-    Public Function GetFolderCountLabel() As ToolStripStatusLabel
-        Return lblAttachEmail
-    End Function
-
-    Public Function GetStatusLabel() As ToolStripStatusLabel
-        Return lblAttachment
     End Function
 
     Public Function GetAttachmentCountLabel() As ToolStripStatusLabel
@@ -111,7 +91,7 @@ Partial Public Class MailDownloadForm
         _checkedMessageKeys = New List(Of String)
         _excludedFilters = New List(Of String)
         _folderBrowser = New FolderBrowserDialog()
-        _folderBrowser.SelectedPath = GetNameTextBox().Text
+        _folderBrowser.SelectedPath = GetPathTextBox().Text
         SelectedExtensions = New List(Of String)
         SharedMessageRows = New List(Of String())
 
@@ -148,20 +128,20 @@ Partial Public Class MailDownloadForm
     End Sub
 
     Private Sub OnSaveOptionClick(sender As Object, e As EventArgs)
-        GetTreePanel().Visible = True
-        GetTreePanel().BringToFront()
+        GetSaveOptionPanel().Visible = True
+        GetSaveOptionPanel().BringToFront()
     End Sub
 
     Private Sub OnOptionCancelClick(sender As Object, e As EventArgs)
-        GetTreePanel().Visible = False
+        GetSaveOptionPanel().Visible = False
     End Sub
 
     Private Sub OnBrowseClick(sender As Object, e As EventArgs)
-        If _folderBrowser.ShowDialog() = DialogResult.OK Then GetNameTextBox().Text = _folderBrowser.SelectedPath
+        If _folderBrowser.ShowDialog() = DialogResult.OK Then GetPathTextBox().Text = _folderBrowser.SelectedPath
     End Sub
 
     Private Sub OnPathChanged(sender As Object, e As EventArgs)
-        _folderBrowser.SelectedPath = GetNameTextBox().Text
+        _folderBrowser.SelectedPath = GetPathTextBox().Text
     End Sub
 
     Private Sub OnFilterClick(sender As Object, e As EventArgs)
@@ -198,7 +178,7 @@ Partial Public Class MailDownloadForm
             Dim row As ListViewItem = obj_listview.Items.Add(MessageKey(result7, result6), (obj_listview.Items.Count + 1).ToString, 0)
             row.SubItems.AddRange(New String() {result, result2, result3, result4, result5, result6, result7})
             row.Checked = True
-            GetStatusLabel().Text = (Convert.ToInt32(GetStatusLabel().Text) + Convert.ToInt32(result)).ToString
+            GetAttachmentCountLabel().Text = (Convert.ToInt32(GetAttachmentCountLabel().Text) + Convert.ToInt32(result)).ToString
         End If
     End Sub
 

@@ -268,7 +268,7 @@ Partial Public Class MailDownloadForm
             _messageCache.Add(MessageKey(folderName, messagexIndex.UId.ToString), messagexIndex)
             ' The label must hold an integer, or Convert.ToInt32 throws and the row is skipped. The
             ' scan runs on a worker thread, so the label is set on the list's thread.
-            GetMessagesList().Invoke(New MethodInvoker(Sub() GetMessageCountLabel().Text = (Convert.ToInt32(GetMessageCountLabel().Text) + 1).ToString))
+            GetMessagesList().Invoke(New MethodInvoker(Sub() GetMailCountLabel().Text = (Convert.ToInt32(GetMailCountLabel().Text) + 1).ToString))
             _serverHost = UiText.ProcessingMessage()
             If _progressForm.InvokeRequired Then
                 _progressForm.Invoke(New System.Windows.Forms.MethodInvoker(AddressOf UpdateProgressText))
@@ -305,14 +305,14 @@ Partial Public Class MailDownloadForm
             ' CollectCheckedMessageKeys and BuildDownloadPath read sub-items 6 and 7 by fixed index.
             ' Changing the argument order here changes what they read. A message with no Date
             ' throws on .Value and is skipped.
-            AddMessageRow(GetMessagesListView(), i.ToString, strSender, strReceiver, messagexIndex.Subject, CStr(messagexIndex.[Date].Value), messagexIndex.UId.ToString, folderName)
+            AddMessageRow(GetMessagesList(), i.ToString, strSender, strReceiver, messagexIndex.Subject, CStr(messagexIndex.[Date].Value), messagexIndex.UId.ToString, folderName)
 
             If _isDownloading Then
                 _remainingQuota = CInt(_lastSelectedItem - 1)
                 ExportFullRows = False
                 ExportCancelled = False
                 _cancelRequested = False
-                If Not GetMainCheckBox().Checked And Not GetExtraCheckBox().Checked And Not GetSecondCheckBox().Checked Then
+                If Not GetDownloadAllCheckBox().Checked And Not GetDownloadByTypeCheckBox().Checked And Not GetExportSendersCheckBox().Checked Then
                     MessageBox.Show(UiText.SetupOptions())
                 Else
 
@@ -342,9 +342,9 @@ Partial Public Class MailDownloadForm
     End Function
 
     Private Sub HandleFormLoad(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-        GetNameTextBox().Text = Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
+        GetPathTextBox().Text = Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
         _autoConnect = False
-        GetThirdListView().Items(0).Checked = True
+        GetQueryListView().Items(0).Checked = True
         ' Capping both pickers at the current time keeps date filters from reaching into the
         ' future.
         GetStartDatePicker().MaxDate = DateTime.Now
@@ -474,7 +474,7 @@ Partial Public Class MailDownloadForm
 
     Private Sub CollectCheckedMessageKeys()
         Dim listViewItem As System.Windows.Forms.ListViewItem
-        For Each listViewItem In GetMessagesListView().CheckedItems
+        For Each listViewItem In GetMessagesList().CheckedItems
 
             _checkedMessageKeys.Add(MessageKey(listViewItem.SubItems(7).Text, listViewItem.SubItems(6).Text))
         Next
@@ -485,7 +485,7 @@ Partial Public Class MailDownloadForm
         ' therefore add duplicates to SelectedExtensions.
         If ExtensionsApplied Then
             Dim lvItem As System.Windows.Forms.ListViewItem
-            For Each lvItem In GetSecondListView().Items
+            For Each lvItem In GetDownloadExtensionList().Items
                 SelectedExtensions.Add(lvItem.Text)
             Next
         Else
@@ -496,15 +496,15 @@ Partial Public Class MailDownloadForm
 
     ''' <summary>
     ''' Applies the date filter to one cached message. With both boxes checked, it saves messages
-    ''' from start to end inclusive. With only GetSecondOptionCheckBox, it saves those on or before
-    ''' the start date. With only GetOptionCheckBox, it saves those on or after the end date.
+    ''' from start to end inclusive. With only GetFromDateCheckBox, it saves those on or before
+    ''' the start date. With only GetToDateCheckBox, it saves those on or after the end date.
     ''' </summary>
     Private Sub SaveMessageInRange(ByVal index As Integer)
         Dim stringTime As String = CStr(_messageCache.Values(index).Date.Value)
         Dim msgTime As DateTime = Convert.ToDateTime(stringTime)
 
         'SHARE IN THE RANGE OF DATES
-        If GetSecondOptionCheckBox().Checked And GetOptionCheckBox().Checked Then
+        If GetFromDateCheckBox().Checked And GetToDateCheckBox().Checked Then
             ' A start date later than the end date shows a message and saves nothing.
             If DateTime.Compare(GetStartDatePicker().Value, GetEndDatePicker().Value) > 0 Then ' x>y >int positive, x<y return (-) negative, x=y return 0
                 MsgBox(UiText.WrongDates(), MsgBoxStyle.MsgBoxSetForeground)
@@ -516,7 +516,7 @@ Partial Public Class MailDownloadForm
             End If
 
             'SHARE BEFORE DATE
-        ElseIf GetSecondOptionCheckBox().Checked Then
+        ElseIf GetFromDateCheckBox().Checked Then
             If DateTime.Compare(msgTime, Convert.ToDateTime(GetStartDatePicker().Value)) <= 0 Then
                 DownloadMessageAttachments(index, _messageCache.Values(index).From.Address.ToString)
             ElseIf DateTime.Compare(msgTime, Convert.ToDateTime(GetStartDatePicker().Value)) < 0 Then
@@ -524,14 +524,14 @@ Partial Public Class MailDownloadForm
             End If
 
             'SHARE AFTER DATE
-        ElseIf GetOptionCheckBox().Checked Then
+        ElseIf GetToDateCheckBox().Checked Then
             If DateTime.Compare(msgTime, Convert.ToDateTime(GetEndDatePicker().Value)) >= 0 Then
                 DownloadMessageAttachments(index, _messageCache.Values(index).From.Address.ToString)
             ElseIf DateTime.Compare(msgTime, Convert.ToDateTime(GetEndDatePicker().Value)) < 0 Then
                 Return
             End If
 
-        ElseIf GetSecondOptionCheckBox().Checked = False And GetOptionCheckBox().Checked = False Then
+        ElseIf GetFromDateCheckBox().Checked = False And GetToDateCheckBox().Checked = False Then
             DownloadMessageAttachments(index, _messageCache.Values(index).From.Address.ToString)
         End If
     End Sub
@@ -559,7 +559,7 @@ Partial Public Class MailDownloadForm
             Dim msgTime As DateTime = Convert.ToDateTime(stringTime)
 
             'SHARE IN THE RANGE OF DATES
-            If GetSecondOptionCheckBox().Checked And GetOptionCheckBox().Checked Then
+            If GetFromDateCheckBox().Checked And GetToDateCheckBox().Checked Then
                 If DateTime.Compare(GetStartDatePicker().Value, GetEndDatePicker().Value) > 0 Then ' x>y >int positive, x<y return (-) negative, x=y return 0
                     MsgBox(UiText.WrongDates(), MsgBoxStyle.MsgBoxSetForeground)
                     ' A reversed range ends the whole pass after one message box, not just this
@@ -574,7 +574,7 @@ Partial Public Class MailDownloadForm
                 End If
 
                 'SHARE BEFORE DATE
-            ElseIf GetSecondOptionCheckBox().Checked Then
+            ElseIf GetFromDateCheckBox().Checked Then
                 If DateTime.Compare(msgTime, Convert.ToDateTime(GetStartDatePicker().Value)) <= 0 Then
                     DownloadMessageAttachments(i, _messageCache.Values(i).From.Address.ToString)
                 ElseIf DateTime.Compare(msgTime, Convert.ToDateTime(GetStartDatePicker().Value)) < 0 Then
@@ -582,14 +582,14 @@ Partial Public Class MailDownloadForm
                 End If
 
                 'SHARE AFTER DATE
-            ElseIf GetOptionCheckBox().Checked Then
+            ElseIf GetToDateCheckBox().Checked Then
                 If DateTime.Compare(msgTime, Convert.ToDateTime(GetEndDatePicker().Value)) >= 0 Then
                     DownloadMessageAttachments(i, _messageCache.Values(i).From.Address.ToString)
                 ElseIf DateTime.Compare(msgTime, Convert.ToDateTime(GetEndDatePicker().Value)) < 0 Then
                     Continue For
                 End If
 
-            ElseIf GetSecondOptionCheckBox().Checked = False And GetOptionCheckBox().Checked = False Then
+            ElseIf GetFromDateCheckBox().Checked = False And GetToDateCheckBox().Checked = False Then
                 DownloadMessageAttachments(i, _messageCache.Values(i).From.Address.ToString)
             End If
 
@@ -625,7 +625,7 @@ Partial Public Class MailDownloadForm
     Private Sub BuildDownloadPath()
         Try
             _basePath = _folderBrowser.SelectedPath
-            _basePath += UiText.Slash() & GetMessagesListView().Items(_currentMessageKey).SubItems(7).Text
+            _basePath += UiText.Slash() & GetMessagesList().Items(_currentMessageKey).SubItems(7).Text
 
             If Directory.Exists(_basePath) = False Then
                 Directory.CreateDirectory(_basePath)

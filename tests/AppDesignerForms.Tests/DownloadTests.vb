@@ -41,7 +41,7 @@ Public Class DownloadTests
                 Assert.Contains(".jpg", offered)
                 Assert.Equal({".pdf", ".txt"}, MailDownloadForm.SelectedExtensions)
                 Assert.True(MailDownloadForm.ExtensionsApplied)
-                Assert.Same(MainWindow.GetOptionsForm().DownloadExtensionList, form.GetSecondListView())
+                Assert.Same(MainWindow.GetOptionsForm().DownloadExtensionList, form.GetDownloadExtensionList())
                 ChooseTypes(form, Sub(dialog)
                                       dialog.AddAllButton.PerformClick()
                                       dialog.CancelFilterButton.PerformClick()
