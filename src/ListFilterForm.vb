@@ -2,11 +2,11 @@
 ''' Filters the main window's list by the end of the sender's address or by the sender.
 ''' </summary>
 Public Class ListFilterForm
-    Public Function GetExtensionFilterTextBox() As TextBox
+    Public Function GetEndingFilterTextBox() As TextBox
         Return EndingTextBox
     End Function
 
-    Public Function GetExtensionExcludeTextBox() As TextBox
+    Public Function GetEndingExcludeTextBox() As TextBox
         Return EndingExcludeTextBox
     End Function
 
@@ -23,7 +23,7 @@ Public Class ListFilterForm
     End Function
 
     Private Sub EndingFilterButton_Click(sender As Object, e As EventArgs) Handles EndingFilterButton.Click
-        MainWindow.ui().ApplyExtensionFilter()
+        MainWindow.ui().ApplyAddressEndingFilter()
     End Sub
 
     Private Sub SenderFilterButton_Click(sender As Object, e As EventArgs) Handles SenderFilterButton.Click

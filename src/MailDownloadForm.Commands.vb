@@ -200,16 +200,16 @@ Partial Public Class MailDownloadForm
     End Sub
 
     ''' <summary>
-    ''' This does the same work as RunDownloadThread, but the cache index comes from fndex and the
-    ''' sender column comes from fValue.
+    ''' This does the same work as RunDownloadThread, but the cache index comes from cacheIndex and
+    ''' the sender column comes from senderAddress.
     ''' </summary>
-    Private Sub DownloadMessageAttachments(fndex As Integer, fValue As String)
+    Private Sub DownloadMessageAttachments(cacheIndex As Integer, senderAddress As String)
         _currentMessageKey = UiText.EmptyText()
         For Each checkedKey As String In _checkedMessageKeys
             If _cancelRequested = True Then
                 Exit For
             End If
-            If _messageCache.Keys.ElementAtOrDefault(fndex) = checkedKey Then
+            If _messageCache.Keys.ElementAtOrDefault(cacheIndex) = checkedKey Then
 
                 'beauty in vb.net is all about the function delegation
                 If _progressForm.InvokeRequired = True Then
@@ -226,7 +226,7 @@ Partial Public Class MailDownloadForm
 
                 If _folderPerSenderAndDate = True Then
                     Dim folderAndSubject As String
-                    folderAndSubject = _messageCache.Values.ElementAtOrDefault(fndex).From.Address.ToString() + UiText.DateSeparator() + _messageCache.Values.ElementAtOrDefault(fndex).Date.Value.ToShortDateString()
+                    folderAndSubject = _messageCache.Values.ElementAtOrDefault(cacheIndex).From.Address.ToString() + UiText.DateSeparator() + _messageCache.Values.ElementAtOrDefault(cacheIndex).Date.Value.ToShortDateString()
                     folderAndSubject = folderAndSubject.Replace(UiText.InvalidPathText(), UiText.PathReplacementText())
                     If Not IsWithinFolder(_basePath, _basePath + UiText.PathSeparator() + folderAndSubject) Then
                         Exit For
@@ -242,7 +242,7 @@ Partial Public Class MailDownloadForm
                     End If
                 ElseIf _folderPerSender = True Then
                     Dim FetchedStr As String
-                    FetchedStr = _messageCache.Values.ElementAtOrDefault(fndex).From.Address.ToString
+                    FetchedStr = _messageCache.Values.ElementAtOrDefault(cacheIndex).From.Address.ToString
                     If Not IsWithinFolder(_basePath, _basePath + UiText.PathSeparator() + FetchedStr) Then
                         Exit For
                     End If
@@ -252,7 +252,7 @@ Partial Public Class MailDownloadForm
                     End If
                 End If
 
-                For Each singleAttachment As ImapX.Attachment In _messageCache.Values.ElementAtOrDefault(fndex).Attachments
+                For Each singleAttachment As ImapX.Attachment In _messageCache.Values.ElementAtOrDefault(cacheIndex).Attachments
 
                     _attachmentCounter += 1
                     If AppSettings.IsRegistered = False Then
@@ -270,7 +270,7 @@ Partial Public Class MailDownloadForm
                             singleAttachment.Download()
                             singleAttachment.Save(saveFolder, attachmentName)
 
-                            SharedMessageRows.Add(New String() {singleAttachment.FileName, UiText.StatusSaved(), fValue, saveFolder})
+                            SharedMessageRows.Add(New String() {singleAttachment.FileName, UiText.StatusSaved(), senderAddress, saveFolder})
 
                             If AppSettings.IsRegistered = False Then
                                 If _currentTotal >= 20 Then
@@ -280,7 +280,7 @@ Partial Public Class MailDownloadForm
 
                         Catch ex As Exception
 
-                            SharedMessageRows.Add(New String() {singleAttachment.FileName, UiText.StatusFailed(), fValue, _exportPath})
+                            SharedMessageRows.Add(New String() {singleAttachment.FileName, UiText.StatusFailed(), senderAddress, _exportPath})
 
                         End Try
 
@@ -297,7 +297,7 @@ Partial Public Class MailDownloadForm
                                     End If
                                     singleAttachment.Download()
                                     singleAttachment.Save(saveFolder, attachmentName)
-                                    SharedMessageRows.Add(New String() {singleAttachment.FileName, UiText.StatusSaved(), fValue, saveFolder})
+                                    SharedMessageRows.Add(New String() {singleAttachment.FileName, UiText.StatusSaved(), senderAddress, saveFolder})
 
                                     If AppSettings.IsRegistered = False Then
                                         If _currentTotal >= 20 Then
@@ -305,7 +305,7 @@ Partial Public Class MailDownloadForm
                                         End If
                                     End If
                                 Catch fileErr As Exception
-                                    SharedMessageRows.Add(New String() {singleAttachment.FileName, UiText.StatusFailed(), fValue, _exportPath})
+                                    SharedMessageRows.Add(New String() {singleAttachment.FileName, UiText.StatusFailed(), senderAddress, _exportPath})
 
                                 End Try
 
@@ -395,7 +395,7 @@ Partial Public Class MailDownloadForm
                 If _isDownloading = True Then
 
                     ' The folder-on-demand download runs when _isDownloading is True; otherwise
-                    ' RunFilteredExport runs.
+                    ' RunDateFilteredDownload runs.
                     USRTHREAD = New Thread(AddressOf RunDownloadThread)
 
                     ' The apartment state can only be set before Start.
@@ -405,7 +405,7 @@ Partial Public Class MailDownloadForm
                     ShowProgressDialog()
                 Else
 
-                    USRTHREAD = New Thread(AddressOf RunFilteredExport)
+                    USRTHREAD = New Thread(AddressOf RunDateFilteredDownload)
 
                     Call USRTHREAD.SetApartmentState(ApartmentState.STA)
                     Call USRTHREAD.Start()
@@ -673,15 +673,15 @@ Partial Public Class MailDownloadForm
         BeginSync()
     End Sub
 
-    Public Sub ApplyExtensionFilter()
+    Public Sub ApplyAddressEndingFilter()
         Dim y As New List(Of String())
         ' The array is sized before the list is cleared. Its length serves as the row count in
         ' exclude mode.
         Dim z As String() = New String(-1 + (GetMessagesList().Items.Count)) {}
         _excludedFilters.Clear()
-        Dim ex As String
+        Dim includeText As String
         Dim invert As Integer
-        Dim replacementString As String
+        Dim excludeText As String
         Dim separators As String()
         Dim allArr As String()
         Dim invertSepArr As String()
@@ -694,16 +694,16 @@ Partial Public Class MailDownloadForm
 
         'remove all items from listview
         GetMessagesList().Items.Clear()
-        ex = MainWindow.GetFilterForm().GetExtensionFilterTextBox().Text
-        replacementString = MainWindow.GetFilterForm().GetExtensionExcludeTextBox().Text
+        includeText = MainWindow.GetFilterForm().GetEndingFilterTextBox().Text
+        excludeText = MainWindow.GetFilterForm().GetEndingExcludeTextBox().Text
         ' The exclude box is cleared after reading, so each filter run starts with it empty.
-        MainWindow.GetFilterForm().GetExtensionExcludeTextBox().Text = UiText.EmptyText()
+        MainWindow.GetFilterForm().GetEndingExcludeTextBox().Text = UiText.EmptyText()
 
         separators = New String() {UiText.FilterSeparator1(), UiText.FilterSeparator2(), UiText.FilterSeparator3(), UiText.FilterSeparator4(), UiText.FilterSeparator5()}
         ' With RemoveEmptyEntries an empty box gives an empty array. In either mode the inner loop
         ' then never runs, and the list is left empty.
-        allArr = ex.Split(separators, StringSplitOptions.RemoveEmptyEntries)
-        invertSepArr = replacementString.Split(separators, StringSplitOptions.RemoveEmptyEntries)
+        allArr = includeText.Split(separators, StringSplitOptions.RemoveEmptyEntries)
+        invertSepArr = excludeText.Split(separators, StringSplitOptions.RemoveEmptyEntries)
 
         invert = 0
         If MainWindow.GetFilterForm().GetIncludeModeCheckBox().Checked = True Then
@@ -778,9 +778,9 @@ Partial Public Class MailDownloadForm
         Dim invert As Integer = 0
 
         For Each item In y
-            ' Only rows for which ImapValidator returns True for column 2, given both entry lists,
-            ' are put back.
-            If ImapValidator(item(2), allArr, invertSepArr) = True Then
+            ' Only rows for which SenderFilterMatches returns True for column 2, given both entry
+            ' lists, are put back.
+            If SenderFilterMatches(item(2), allArr, invertSepArr) = True Then
                 GetMessagesList().Items.Add(item(8), item(0), 0)
                 GetMessagesList().Items.Item(invert).SubItems.Add(item(1))
                 GetMessagesList().Items.Item(invert).SubItems.Add(item(2))

@@ -2,7 +2,7 @@
 Partial Class MailDownloadForm
     Inherits System.Windows.Forms.Form
 
-    Private _autoConnect As Object
+    Private _runStarted As Object
     Private _currentFolder As Object
     Private _keywordSeparator As String
     Private _keywords As String()
@@ -22,7 +22,7 @@ Partial Class MailDownloadForm
     Private _isConnected As Boolean
     Private _isAuthenticated As Boolean
     Private _isDisconnected As Boolean
-    Private _serverHost As String
+    Private _statusText As String
     Private _emailFilter As String
     Private _attachmentFolder As String
     Private _progressState As Object

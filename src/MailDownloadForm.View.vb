@@ -122,7 +122,7 @@ Partial Public Class MailDownloadForm
     ''' </summary>
     Private Sub OnScanClick(sender As Object, e As EventArgs)
         _cancelRequested = False
-        _loadThread = New System.Threading.Thread(AddressOf ExportMessages)
+        _loadThread = New System.Threading.Thread(AddressOf ScanCheckedFolders)
         BeginInvoke(New MethodInvoker(AddressOf _loadThread.Start))
         OpenConnectionDialog()
     End Sub
@@ -191,7 +191,7 @@ Partial Public Class MailDownloadForm
     End Function
 
     Public Sub UpdateProgressText()
-        _progressForm.TitleLabel.Text = _serverHost
+        _progressForm.TitleLabel.Text = _statusText
     End Sub
 
     ''' <summary>
@@ -247,9 +247,9 @@ Partial Public Class MailDownloadForm
     End Sub
 
     ''' <summary>
-    ''' Connects and logs in with the same client that ExportMessages uses, saves the account when
-    ''' asked and not saved yet, and lists the server's folders three levels deep. Each node's Name
-    ''' is the folder's own name, which ExportMessages looks the folder up by.
+    ''' Connects and logs in with the same client that ScanCheckedFolders uses, saves the account
+    ''' when asked and not saved yet, and lists the server's folders three levels deep. Each node's
+    ''' Name is the folder's own name, which ScanCheckedFolders looks the folder up by.
     ''' </summary>
     Private Sub LoadFolders()
         Try
@@ -300,7 +300,7 @@ Partial Public Class MailDownloadForm
     ''' True when the address contains one of the include entries (or there is none) and none of the
     ''' exclude entries, ignoring case.
     ''' </summary>
-    Public Function ImapValidator(address As String, includeEntries() As String, excludeEntries() As String) As Boolean
+    Public Function SenderFilterMatches(address As String, includeEntries() As String, excludeEntries() As String) As Boolean
         Dim matches As Func(Of String, Boolean) = Function(entry) address.IndexOf(entry, StringComparison.OrdinalIgnoreCase) >= 0
         Return (includeEntries.Length = 0 OrElse includeEntries.Any(matches)) AndAlso Not excludeEntries.Any(matches)
     End Function

@@ -21,7 +21,7 @@ Partial Public Class MailDownloadForm
     ''' folder up to three tree levels deep and passes each result to DownloadMessages. The Finally
     ''' block runs even on an early Return, so the progress dialog is always closed.
     ''' </summary>
-    Public Sub ExportMessages()
+    Public Sub ScanCheckedFolders()
         Dim SearchText As Boolean
         Dim boxCount As Long
         Dim folderName As String
@@ -40,12 +40,12 @@ Partial Public Class MailDownloadForm
             If _imapClient Is Nothing Then _imapClient = New ImapClient(UiText.ImapHost(), 993, True, True)
             ' True means a run has started. HandleFormClosing then asks whether to stop the run
             ' instead of simply confirming the close.
-            _autoConnect = True
+            _runStarted = True
             _isFinished = False
             SearchText = False
             If Not _imapClient.IsConnected Then
                 If _imapClient.Connect() Then
-                    _serverHost = UiText.ConnectedToServer()
+                    _statusText = UiText.ConnectedToServer()
                     ' The status text is refreshed only when this runs off the UI thread. On the
                     ' UI thread UpdateProgressText is not called.
                     If _progressForm.InvokeRequired Then _progressForm.Invoke(New System.Windows.Forms.MethodInvoker(AddressOf UpdateProgressText))
@@ -58,7 +58,7 @@ Partial Public Class MailDownloadForm
             If Not _imapClient.IsAuthenticated Then
                 Try
                     If _imapClient.Login(GetUserComboBox().Text, GetPasswordTextBox().Text) Then
-                        _serverHost = UiText.LoginSucceeded()
+                        _statusText = UiText.LoginSucceeded()
                         If _progressForm.InvokeRequired Then _progressForm.Invoke(New System.Windows.Forms.MethodInvoker(AddressOf UpdateProgressText))
                     Else
                         MsgBox(UiText.UnableToConnect())
@@ -209,8 +209,8 @@ Partial Public Class MailDownloadForm
             _progressForm.ProgressBar2.Value = _attachmentCounter
             GetSavedCountLabel().Text = _attachmentCounter.ToString
         Else
-            ' This branch is used while RunFilteredExport sets SuppressPrompts. The bar and the
-            ' saved-count label are left untouched.
+            ' This branch is used while RunDateFilteredDownload sets SuppressPrompts. The bar and
+            ' the saved-count label are left untouched.
             _progressForm.MessagesLabel.Text = UiText.ScanningMessages() & _attachmentCounter.ToString & UiText.OfText() & _maxMessages.ToString & UiText.AttachmentsFound()
         End If
 
@@ -232,7 +232,7 @@ Partial Public Class MailDownloadForm
                 _currentFolderLabel = folderName & UiText.MessageInFolder()
                 If _progressForm.InvokeRequired Then _progressForm.Invoke(New System.Windows.Forms.MethodInvoker(AddressOf UpdateProgressValue)) Else UpdateProgressValue()
                 _downloadAttempts = _downloadAttempts + 1
-                _serverHost = UiText.Downloading()
+                _statusText = UiText.Downloading()
                 If _progressForm.InvokeRequired Then
                     _progressForm.Invoke(New System.Windows.Forms.MethodInvoker(AddressOf UpdateProgressText))
                 End If
@@ -260,16 +260,16 @@ Partial Public Class MailDownloadForm
     ''' Dictionary.Add throws on a message already in _messageCache.
     ''' The caller's handler swallows that, so a scan again adds no second row for the message.
     ''' </summary>
-    Public Sub SaveMessage(ByVal messagexIndex As Message, ByVal folderName As String)
+    Public Sub SaveMessage(ByVal message As Message, ByVal folderName As String)
 
-        Dim i As Integer = messagexIndex.Attachments.Count()
+        Dim i As Integer = message.Attachments.Count()
         _attachmentCount = 0
         If i > 0 Then
-            _messageCache.Add(MessageKey(folderName, messagexIndex.UId.ToString), messagexIndex)
+            _messageCache.Add(MessageKey(folderName, message.UId.ToString), message)
             ' The label must hold an integer, or Convert.ToInt32 throws and the row is skipped. The
             ' scan runs on a worker thread, so the label is set on the list's thread.
             GetMessagesList().Invoke(New MethodInvoker(Sub() GetMailCountLabel().Text = (Convert.ToInt32(GetMailCountLabel().Text) + 1).ToString))
-            _serverHost = UiText.ProcessingMessage()
+            _statusText = UiText.ProcessingMessage()
             If _progressForm.InvokeRequired Then
                 _progressForm.Invoke(New System.Windows.Forms.MethodInvoker(AddressOf UpdateProgressText))
             End If
@@ -277,26 +277,26 @@ Partial Public Class MailDownloadForm
             Dim strSender As String = UiText.Blank()
             System.Windows.Forms.Application.DoEvents()
 
-            If messagexIndex.From IsNot Nothing Then
-                strSender = messagexIndex.From.Address
+            If message.From IsNot Nothing Then
+                strSender = message.From.Address
             End If
-            _serverHost = UiText.FetchingHeaders()
+            _statusText = UiText.FetchingHeaders()
             If _progressForm.InvokeRequired Then
                 _progressForm.Invoke(New System.Windows.Forms.MethodInvoker(AddressOf UpdateProgressText))
             End If
             System.Windows.Forms.Application.DoEvents()
 
             Dim strReceiver As String = UiText.Blank()
-            If messagexIndex.[To] IsNot Nothing Then
+            If message.[To] IsNot Nothing Then
                 ' One recipient gives the bare address. With more than one, every address but the
                 ' last is followed by UiText.Comma(). For example, two recipients give "a,b".
-                For p = 0 To messagexIndex.[To].Count - 1
-                    If p = 0 And messagexIndex.[To].Count - 1 = 0 Then
-                        strReceiver = messagexIndex.[To].Item(p).Address
-                    ElseIf messagexIndex.[To].Count - 1 = p Then
-                        strReceiver += messagexIndex.[To].Item(p).Address
+                For p = 0 To message.[To].Count - 1
+                    If p = 0 And message.[To].Count - 1 = 0 Then
+                        strReceiver = message.[To].Item(p).Address
+                    ElseIf message.[To].Count - 1 = p Then
+                        strReceiver += message.[To].Item(p).Address
                     Else
-                        strReceiver += messagexIndex.[To].Item(p).Address & UiText.Comma()
+                        strReceiver += message.[To].Item(p).Address & UiText.Comma()
                     End If
                 Next
             End If
@@ -305,7 +305,7 @@ Partial Public Class MailDownloadForm
             ' CollectCheckedMessageKeys and BuildDownloadPath read sub-items 6 and 7 by fixed index.
             ' Changing the argument order here changes what they read. A message with no Date
             ' throws on .Value and is skipped.
-            AddMessageRow(GetMessagesList(), i.ToString, strSender, strReceiver, messagexIndex.Subject, CStr(messagexIndex.[Date].Value), messagexIndex.UId.ToString, folderName)
+            AddMessageRow(GetMessagesList(), i.ToString, strSender, strReceiver, message.Subject, CStr(message.[Date].Value), message.UId.ToString, folderName)
 
             If _isDownloading Then
                 _remainingQuota = CInt(_lastSelectedItem - 1)
@@ -343,7 +343,7 @@ Partial Public Class MailDownloadForm
 
     Private Sub HandleFormLoad(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         GetPathTextBox().Text = Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
-        _autoConnect = False
+        _runStarted = False
         GetQueryListView().Items(0).Checked = True
         ' Capping both pickers at the current time keeps date filters from reaching into the
         ' future.
@@ -365,8 +365,8 @@ Partial Public Class MailDownloadForm
     Private Sub LoadSettings()
         Try
             If File.Exists(AppDataDirectory & UiText.AccountsFile()) Then
-                Dim JSONData As String = File.ReadAllText(AppDataDirectory & UiText.AccountsFile())
-                Dim AllData() As String = JSONData.Split(AccountSeparators, StringSplitOptions.RemoveEmptyEntries)
+                Dim accountsText As String = File.ReadAllText(AppDataDirectory & UiText.AccountsFile())
+                Dim AllData() As String = accountsText.Split(AccountSeparators, StringSplitOptions.RemoveEmptyEntries)
                 ' An entry without a password part makes rawdata(1) throw. The handler below
                 ' swallows it, leaving the boxes and list partly filled.
                 Dim rawdata() As String = AllData(AllData.Length - 1).Split(CredentialSeparator, StringSplitOptions.RemoveEmptyEntries)
@@ -393,8 +393,8 @@ Partial Public Class MailDownloadForm
             UiText.AccountSeparator()
         }
 
-        Dim JSONData As String = File.ReadAllText(AppDataDirectory & UiText.AccountsFile())
-        Dim AllData() As String = JSONData.Split(AccountStr, StringSplitOptions.RemoveEmptyEntries)
+        Dim accountsText As String = File.ReadAllText(AppDataDirectory & UiText.AccountsFile())
+        Dim AllData() As String = accountsText.Split(AccountStr, StringSplitOptions.RemoveEmptyEntries)
 
         Try
             Dim inner() As String = {
@@ -444,7 +444,7 @@ Partial Public Class MailDownloadForm
     Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
         ' There are three cases: no run has started, a run is still going, or a run has finished.
         ' Only the middle one tears down the IMAP session.
-        If _autoConnect = False Then
+        If _runStarted = False Then
             Dim result1 As MsgBoxResult = MsgBox(UiText.ConfirmClose(), MsgBoxStyle.YesNo)
             If result1 = MsgBoxResult.No Then e.Cancel = True
         ElseIf Not _isFinished Then
@@ -536,7 +536,7 @@ Partial Public Class MailDownloadForm
         End If
     End Sub
 
-    Private Sub RunFilteredExport()
+    Private Sub RunDateFilteredDownload()
 
         SuppressPrompts = True
         If _progressForm.InvokeRequired Then
