@@ -10,13 +10,13 @@ Partial Public Class MailDownloadForm
     ''' </summary>
     Public Delegate Sub SetStatusItemTextHandler(stbar As StatusStrip, i As Integer, msg As String)
 
-    Public Delegate Sub AddTreeNodeHandler(temp_treeview As TreeView, result As String)
+    Public Delegate Sub AddTreeNodeHandler(tree As TreeView, folderName As String)
 
-    Public Delegate Sub AddChildTreeNodeHandler(temp_treeview As TreeView, result As String, result2 As String)
+    Public Delegate Sub AddChildTreeNodeHandler(tree As TreeView, folderName As String, childName As String)
 
     Public Delegate Sub BoolValueHandler(sender As Object, e As Boolean)
 
-    Public Delegate Sub AddGrandchildTreeNodeHandler(temp_treeview As TreeView, result As String, result2 As String, result3 As String)
+    Public Delegate Sub AddGrandchildTreeNodeHandler(tree As TreeView, folderName As String, childName As String, grandchildName As String)
 
     Public Delegate Sub ObjectTextHandler(sender As Object, msg As String)
 
@@ -24,7 +24,7 @@ Partial Public Class MailDownloadForm
     ''' Takes the ListView and then seven strings. Every caller must supply all seven values in this
     ''' same order.
     ''' </summary>
-    Public Delegate Sub AddMessageRowHandler(obj_listview As ListView, result As String, result2 As String, result3 As String, result4 As String, result5 As String, result6 As String, result7 As String)
+    Public Delegate Sub AddMessageRowHandler(list As ListView, attachmentCount As String, sender As String, receivers As String, subject As String, sentDate As String, uid As String, folderName As String)
 
     Public Delegate Sub BoolStateHandler(sender As Object, e As Boolean)
 

@@ -170,15 +170,15 @@ Partial Public Class MailDownloadForm
         GetMessagesList().ListViewItemSorter = Nothing
     End Sub
 
-    Public Sub AddMessageRow(obj_listview As ListView, result As String, result2 As String, result3 As String, result4 As String, result5 As String, result6 As String, result7 As String)
-        If obj_listview.InvokeRequired Then
-            obj_listview.Invoke(New AddMessageRowHandler(AddressOf AddMessageRow), New Object() {obj_listview, result, result2, result3, result4, result5, result6, result7})
+    Public Sub AddMessageRow(list As ListView, attachmentCount As String, sender As String, receivers As String, subject As String, sentDate As String, uid As String, folderName As String)
+        If list.InvokeRequired Then
+            list.Invoke(New AddMessageRowHandler(AddressOf AddMessageRow), New Object() {list, attachmentCount, sender, receivers, subject, sentDate, uid, folderName})
         Else
             ' The row is keyed as _messageCache is; BuildDownloadPath looks the row up by that key.
-            Dim row As ListViewItem = obj_listview.Items.Add(MessageKey(result7, result6), (obj_listview.Items.Count + 1).ToString, 0)
-            row.SubItems.AddRange(New String() {result, result2, result3, result4, result5, result6, result7})
+            Dim row As ListViewItem = list.Items.Add(MessageKey(folderName, uid), (list.Items.Count + 1).ToString, 0)
+            row.SubItems.AddRange(New String() {attachmentCount, sender, receivers, subject, sentDate, uid, folderName})
             row.Checked = True
-            GetAttachmentCountLabel().Text = (Convert.ToInt32(GetAttachmentCountLabel().Text) + Convert.ToInt32(result)).ToString
+            GetAttachmentCountLabel().Text = (Convert.ToInt32(GetAttachmentCountLabel().Text) + Convert.ToInt32(attachmentCount)).ToString
         End If
     End Sub
 
@@ -217,27 +217,27 @@ Partial Public Class MailDownloadForm
         End If
     End Sub
 
-    Public Sub AddTreeNode(temp_treeview As TreeView, result As String)
-        If temp_treeview.InvokeRequired Then
-            temp_treeview.Invoke(New AddTreeNodeHandler(AddressOf AddTreeNode), New Object() {temp_treeview, result})
+    Public Sub AddTreeNode(tree As TreeView, folderName As String)
+        If tree.InvokeRequired Then
+            tree.Invoke(New AddTreeNodeHandler(AddressOf AddTreeNode), New Object() {tree, folderName})
         Else
-            temp_treeview.Nodes.Add(result, result)
+            tree.Nodes.Add(folderName, folderName)
         End If
     End Sub
 
-    Public Sub AddChildTreeNode(temp_treeview As TreeView, result As String, result2 As String)
-        If temp_treeview.InvokeRequired Then
-            temp_treeview.Invoke(New AddChildTreeNodeHandler(AddressOf AddChildTreeNode), New Object() {temp_treeview, result, result2})
+    Public Sub AddChildTreeNode(tree As TreeView, folderName As String, childName As String)
+        If tree.InvokeRequired Then
+            tree.Invoke(New AddChildTreeNodeHandler(AddressOf AddChildTreeNode), New Object() {tree, folderName, childName})
         Else
-            temp_treeview.Nodes(result).Nodes.Add(result2, result2)
+            tree.Nodes(folderName).Nodes.Add(childName, childName)
         End If
     End Sub
 
-    Public Sub AddGrandchildTreeNode(temp_treeview As TreeView, result As String, result2 As String, result3 As String)
-        If temp_treeview.InvokeRequired Then
-            temp_treeview.Invoke(New AddGrandchildTreeNodeHandler(AddressOf AddGrandchildTreeNode), New Object() {temp_treeview, result, result2, result3})
+    Public Sub AddGrandchildTreeNode(tree As TreeView, folderName As String, childName As String, grandchildName As String)
+        If tree.InvokeRequired Then
+            tree.Invoke(New AddGrandchildTreeNodeHandler(AddressOf AddGrandchildTreeNode), New Object() {tree, folderName, childName, grandchildName})
         Else
-            temp_treeview.Nodes(result).Nodes(result2).Nodes.Add(result3, result3)
+            tree.Nodes(folderName).Nodes(childName).Nodes.Add(grandchildName, grandchildName)
         End If
     End Sub
 
