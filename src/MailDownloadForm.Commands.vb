@@ -577,7 +577,7 @@ Partial Public Class MailDownloadForm
     End Sub
 
     Private Sub OnRefreshClick(sender As Object, e As EventArgs)
-        ReloadMessages()
+        StartLoadingFolders()
     End Sub
 
     Private Sub OnOptionsClick(sender As Object, e As EventArgs)
@@ -630,7 +630,7 @@ Partial Public Class MailDownloadForm
     Private Sub OnUnusedChange(sender As Object, e As EventArgs)
     End Sub
 
-    Private Sub OnDownloadInBackgroundClick(sender As Object, e As EventArgs)
+    Private Sub OnSelectAllFoldersClick(sender As Object, e As EventArgs)
         SetAllTreeNodesChecked(True)
     End Sub
 
@@ -670,7 +670,7 @@ Partial Public Class MailDownloadForm
         _isAuthenticated = False
         _isDisconnected = True
         GetConnectionStatusLabel().Text = UiText.DisconnectedStatus()
-        BeginSync()
+        ClearFolderTree()
     End Sub
 
     Public Sub ApplyAddressEndingFilter()

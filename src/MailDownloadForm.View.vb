@@ -98,7 +98,7 @@ Partial Public Class MailDownloadForm
         AddHandler btnStart.Click, AddressOf OnScanClick
         AddHandler btnGetFolders.Click, AddressOf OnRefreshClick
         AddHandler btnRefreshFolder.Click, AddressOf OnRefreshClick
-        AddHandler btnSelAllFolder.Click, AddressOf OnDownloadInBackgroundClick
+        AddHandler btnSelAllFolder.Click, AddressOf OnSelectAllFoldersClick
         AddHandler btnUnSelAllFolder.Click, AddressOf OnClearCheckedClick
         AddHandler blnClose.Click, AddressOf OnDisconnectClick
         AddHandler btnSaveOption.Click, AddressOf OnSaveOptionClick
@@ -241,7 +241,7 @@ Partial Public Class MailDownloadForm
         End If
     End Sub
 
-    Private Sub ReloadMessages()
+    Private Sub StartLoadingFolders()
         Dim loader As New System.Threading.Thread(AddressOf LoadFolders)
         loader.Start()
     End Sub
@@ -288,7 +288,7 @@ Partial Public Class MailDownloadForm
     ''' <summary>
     ''' Brings the window back to the disconnected state: the closed session's folders go.
     ''' </summary>
-    Private Sub BeginSync()
+    Private Sub ClearFolderTree()
         GetFolderTreeView().Nodes.Clear()
     End Sub
 
